@@ -1,0 +1,53 @@
+Partial Class FrmEditVideo
+    Inherits CustControls.FormBase
+
+    Friend WithEvents Btn_Applytoall As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_AntiClockwiseWatermark As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_HorizontalWatermark As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_ClockwiseWatermark As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_VerticalWatermark As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Cmb_Effect_3d As WELVALIX.Controls.WELVALIXCombobox
+    Friend WithEvents LabBottom As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabTop As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabRight As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabZoom As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabLeft As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabTransparencyNum As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabTransparency As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabTranShowFadeOut As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabTranShowFadeIn As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabTranFadeIn As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabTranFadeOut As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents Btn_TranSetFadeOutUp As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_TranReset As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_TranSetFadeOutDown As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_TranSetFadeInDown As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_TranSetFadeInUp As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_SetFadeOutDown As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_SetFadeOutUp As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_SetFadeInDown As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_SetFadeInUp As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_subVol As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_addVol As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents LabVolumeValue As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabVolume As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabVolumeFadeIn As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabVolumeFadeOut As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabShowFadeIn As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabShowFadeOut As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabPlayerTime As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents Track_EffectBright As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents play_Bar As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_EffectSaturation As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_EffectContrast As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_EffectDepth As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_VolumeFadeOut As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_VolumeFadeIn As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_Volume As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_Transparency As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_TranFadeOut As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents Track_TranFadeIn As WELVALIX.Controls.PlayProgressBar
+    Friend WithEvents rb_TextType As WELVALIX.Controls.WELVALIXRadioButton
+    Friend WithEvents rb_ImageType As WELVALIX.Controls.WELVALIXRadioButton
+    Friend WithEvents rb_None As WELVALIX.Controls.WELVALIXRadioButton
+End Class
