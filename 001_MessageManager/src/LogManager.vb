@@ -5,7 +5,7 @@ Public Class LogManager
     Private Shared _IsDebug As Boolean
 
     Public Shared Function ClearLog() As Boolean
-        If Not _isInit OrElse Not String.IsNullOrEmpty(_logfile) Then
+        If Not _isInit OrElse String.IsNullOrEmpty(_logfile) Then
             Return False
         End If
 
