@@ -19,6 +19,12 @@ Public Class ConverterManager
     Private converterItemsOption() As ConvertOption
     Private Shared pro As ProFileControls.ProfileManager
     Public Shared Event ConvertStateChanged As EventHandler
+    ''' <summary>
+    ''' Commands for FunctionIdens.
+    ''' </summary>
+    Public Enum GlobalIdens
+        StopID = 1
+    End Enum
     Public Sub New(ByVal mainFrm As MainForm)
         _mainForm = mainFrm
     End Sub
@@ -321,7 +327,8 @@ Public Class ConverterManager
         Dim TotalSize As Integer = Marshal.SizeOf(GetType(MediaItem)) * mediaInfoArr.Length
         Dim buf As IntPtr = Marshal.AllocHGlobal(TotalSize)
         For i As Integer = 0 To (mediaInfoArr.Length - 1)
-            Dim partPtr As New IntPtr(buf.ToInt32 + mediaInfoArr(i).Cbsize * i)
+            mediaInfoArr(i).Cbsize = Marshal.SizeOf(GetType(MediaItem))
+            Dim partPtr As New IntPtr(buf.ToInt64 + mediaInfoArr(i).Cbsize * i)
             Marshal.StructureToPtr(mediaInfoArr(i), partPtr, False)
         Next
 

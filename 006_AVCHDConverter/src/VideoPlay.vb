@@ -9,6 +9,9 @@ Public Class VideoPlay
         IsPlaying
         IsPausing
         Finished
+        IsEncounteringError
+        IsStopped = [Default]
+        IsStoped = [Default]
     End Enum
     Public Enum FileExtension
         _7Z = 55122
@@ -72,8 +75,9 @@ Public Class VideoPlay
                 imageName = SavePicPath & "\" & "00000" & "." & AppInfo.SysSetInfo.SysUserSetInfo.Options.PicFormat
             End If
 
-            Dim image As Char = Convert.ToChar(imageName)
+            Dim image As IntPtr = Marshal.StringToHGlobalUni(imageName)
             EncoderDLL.ClipPicture(image)
+            Marshal.FreeHGlobal(image)
             Return True
         Catch ex As Exception
             MessageManager.LogManager.WriteLineError("Failed to clip picture, error:" & ex.Message & ".")
@@ -127,9 +131,8 @@ Public Class VideoPlay
     Public Function getItem(ByVal ArrayIndex As Integer) As MediaInfoDLL.MediaItem
         ' Entries sit back to back at Marshal.SizeOf strides. The index must lie in 0 to
         ' _mediaItemsArrayNum - 1 while the native array is allocated, because nothing here checks
-        ' it. ToInt32 keeps the address in 32 bits, so this arithmetic holds only in a 32-bit
-        ' process.
-        Dim MediaItemPtr As New IntPtr(_pMediaItemsArray.ToInt32 + Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem)) * ArrayIndex)
+        ' it.
+        Dim MediaItemPtr As New IntPtr(_pMediaItemsArray.ToInt64 + Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem)) * ArrayIndex)
         Return CType(Marshal.PtrToStructure(MediaItemPtr, GetType(MediaInfoDLL.MediaItem)), MediaInfoDLL.MediaItem)
     End Function
 
@@ -318,7 +321,7 @@ Public Class VideoPlay
                 changeflag = True
             End If
             If changeflag Then
-                Dim itemAddr As New IntPtr(_pMediaItemsArray.ToInt32 + Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem)) * i)
+                Dim itemAddr As New IntPtr(_pMediaItemsArray.ToInt64 + Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem)) * i)
                 oldMetaItem = CType(Marshal.PtrToStructure(itemAddr, GetType(MediaInfoDLL.MediaItem)), MediaInfoDLL.MediaItem)
                 mediaItem.MediaStartPos = oldMetaItem.MediaStartPos
                 mediaItem.MediaEndPos = oldMetaItem.MediaEndPos
@@ -380,7 +383,7 @@ Public Class VideoPlay
                 changeflag = True
             End If
             If changeflag Then
-                Dim itemAddr As New IntPtr(_pMediaItemsArray.ToInt32 + Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem)) * i)
+                Dim itemAddr As New IntPtr(_pMediaItemsArray.ToInt64 + Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem)) * i)
                 oldMetaItem = CType(Marshal.PtrToStructure(itemAddr, GetType(MediaInfoDLL.MediaItem)), MediaInfoDLL.MediaItem)
                 mediaItem.MediaStartPos = oldMetaItem.MediaStartPos
                 mediaItem.MediaEndPos = oldMetaItem.MediaEndPos
@@ -453,11 +456,11 @@ Public Class VideoPlay
                 _pMediaItemsArray = Marshal.AllocHGlobal(length)
                 For i As Integer = 0 To mediaItems.Length - 1
                     Dim Item As MediaInfoDLL.MediaItem = mediaItems(i)
+                    Item.Cbsize = Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem))
                     Item.FileName = TrimString(mediaItems(i).FileName, Encoding.Unicode.GetByteCount(mediaItems(i).FileName))
-                    ' Entries are written at Cbsize strides, while getItem and the style setters
-                    ' read at Marshal.SizeOf strides. Cbsize must therefore equal the marshalled
-                    ' size of MediaItem.
-                    Dim PMediaItemPtr As New IntPtr(_pMediaItemsArray.ToInt32 + Item.Cbsize * i)
+                    ' Entries are written at Cbsize strides, the marshalled size of MediaItem that
+                    ' getItem and the style setters read at too.
+                    Dim PMediaItemPtr As New IntPtr(_pMediaItemsArray.ToInt64 + Item.Cbsize * i)
                     Marshal.StructureToPtr(Item, PMediaItemPtr, False)
                 Next
             ElseIf _pMediaItemsArray = IntPtr.Zero Then
