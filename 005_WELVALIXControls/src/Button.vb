@@ -154,6 +154,30 @@ Partial Public Class Button
 
         g.DrawString(Me._drawText, Me.Font, Me._textBrush, Me._textPoint)
     End Sub
+    ''' <summary>
+    ''' Centres the text in the control or, with a thumbnail shown and CanMoveText set, in the room
+    ''' right of the thumbnail. Text wider than its room is cut to fit with "..." after it.
+    ''' </summary>
+    Private Sub UpdateTextPoint()
+        Dim left As Integer = 0
+        If Me.CanMoveText AndAlso Me.ShowThumbnails AndAlso Me.Thumbnails IsNot Nothing Then
+            left = Me._thumbnails_x + Me._thumbnails_w
+        End If
+        Dim room As Integer = Me.Width - left
+        Dim text As String = If(Me.Text, String.Empty)
+        Using g As Graphics = Me.CreateGraphics()
+            If text <> "" AndAlso g.MeasureString(text, Me.Font).Width > room Then
+                Do While text <> "" AndAlso g.MeasureString(text & "...", Me.Font).Width > room
+                    text = text.Remove(text.Length - 1)
+                Loop
+                text &= "..."
+            End If
+            Dim size As SizeF = g.MeasureString(text, Me.Font)
+            Me._drawText = text
+            Me._textPoint = New PointF(left + (room - size.Width) / 2, (Me.Height - size.Height) / 2)
+        End Using
+        Me.Invalidate()
+    End Sub
     Private Sub PaintThumbnails(ByVal g As Graphics)
         If Not Me.ShowThumbnails OrElse Me.Thumbnails Is Nothing Then
             Return

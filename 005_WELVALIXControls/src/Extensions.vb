@@ -55,7 +55,7 @@ Public Module Extensions
             ' Invoke blocks the caller until the UI thread has run the method.
             control.Invoke(method, args)
         Else
-            method.Method.Invoke(control, args)
+            method.DynamicInvoke(args)
         End If
     End Sub
 

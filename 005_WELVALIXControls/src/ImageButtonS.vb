@@ -194,6 +194,22 @@ Public Class ImageButtonS
         End Set
     End Property
 
+    ''' <summary>
+    ''' A selected button (a tab) shows DownImage until it is cleared; clearing shows NormalImage.
+    ''' </summary>
+    Public Property Selected() As Boolean
+        Get
+            Return Me._selected
+        End Get
+        Set(ByVal value As Boolean)
+            Me._selected = value
+            If Me.Enabled Then
+                Image = If(value AndAlso BackControlImage.DownImage IsNot Nothing, BackControlImage.DownImage, BackControlImage.NormalImage)
+            End If
+        End Set
+    End Property
+    Private _selected As Boolean
+
     <Description("Image to show when the button is not in any other state."), Category("Appearance")> _
     Public Property NormalImage() As Image
         Get
@@ -323,9 +339,9 @@ Public Class ImageButtonS
     Protected Overloads Overrides Sub OnMouseLeave(ByVal e As EventArgs)
         If (Enabled) Then
             hover = False
-            ' Always returns to NormalImage, even while pressed. The down flag is left set, so a
-            ' later hover shows DownImage again.
-            Image = BackControlImage.NormalImage
+            ' Returns to NormalImage, even while pressed, or to DownImage while Selected. The down
+            ' flag is left set, so a later hover shows DownImage again.
+            Image = If(Selected AndAlso BackControlImage.DownImage IsNot Nothing, BackControlImage.DownImage, BackControlImage.NormalImage)
         End If
 
         MyBase.OnMouseLeave(e)
@@ -373,4 +389,11 @@ Public Class ImageButtonS
         MyBase.OnTextChanged(e)
     End Sub
 #End Region ' Extra Event Overrides
+End Class
+
+''' <summary>
+''' The name 006's designers give ImageButtonS: the same class (its nested ImageType included).
+''' </summary>
+Public Class WELVALIXImageButton
+    Inherits ImageButtonS
 End Class

@@ -68,6 +68,27 @@ Partial Public Class WELVALIXLabel
         Invalidate()
     End Sub
 
+    ''' <summary>
+    ''' Places the text in the padded area by TextAlign. Before the handle exists nothing is
+    ''' measured, so the first paint places it, also after a TextAlign set later than Text.
+    ''' </summary>
+    Private Sub UpTextPoint()
+        If Not IsHandleCreated Then Return
+        Dim area As New Rectangle(Padding.Left, Padding.Top, Width - Padding.Horizontal, Height - Padding.Vertical)
+        Dim g As Graphics = CreateGraphics()
+        Dim f As Size = System.Drawing.Size.Ceiling(g.MeasureString(Text, Font, Math.Max(area.Width, 1)))
+        g.Dispose()
+        Dim align As Integer = CInt(TextAlign)
+        Dim x As Integer = area.Left
+        Dim y As Integer = area.Top
+        If (align And &H222) <> 0 Then x += (area.Width - f.Width) \ 2
+        If (align And &H444) <> 0 Then x += area.Width - f.Width
+        If (align And &H70) <> 0 Then y += (area.Height - f.Height) \ 2
+        If (align And &H700) <> 0 Then y += area.Height - f.Height
+        _textPoint = New Point(x, y)
+        _isInitTextPoint = True
+    End Sub
+
     Private Sub UpSize()
         If Not Disposing AndAlso Not IsDisposed Then
             ' CreateGraphics needs a window handle, so measuring works before the control is
