@@ -457,6 +457,20 @@ Partial Public Class ImageProcessBar
     End Sub
 
     ''' <summary>
+    ''' Centres the knob on the end of the filled part, as in 005's PlayProgressBar. With
+    ''' ProgressWidth 86, ValueTemp 50, MaxValue 100, offset 7 and a 14-wide image: 43 + 7 - 7 = 43.
+    ''' With no image the knob is a Height x Height square.
+    ''' </summary>
+    Private Sub BtnRectangleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim center As Integer = (ProgressWidth * ValueTemp) \ MaxValue + Me._elementOffset_h
+        If Not ValueBtnImage Is Nothing Then
+            _valueBtnRectangle = New Rectangle(center - ValueBtnImage.Width \ 2, 0, ValueBtnImage.Width, ValueBtnImage.Height)
+        Else
+            _valueBtnRectangle = New Rectangle(center - Me.Height \ 2, 0, Me.Height, Me.Height)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' With the knob shown, the track is inset by half the knob width so the knob stays inside at
     ''' both ends, and centred vertically. Example: Width 100, knob image 16 wide gives offset 8 and
     ''' ProgressWidth 84.
