@@ -5,6 +5,7 @@ Imports System.IO
 Imports CommonLibrary
 Imports MessageManager
 Imports AVCHDConverter.CustControls
+Imports FontStyle = System.Drawing.FontStyle
 
 Public Class ElementObject
     Private Structure RElement

@@ -23,9 +23,9 @@ Partial Class ImagePreviewList
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.Pan_ImageBorder = New AVCHDConverter.CustContrls.DoubleBufferedPanel()
+        Me.Pan_ImageBorder = New WELVALIX.Controls.DoubleBufferedPanel()
         Me.Btn_Delete = New WELVALIX.Controls.ImageButton()
-        Me.Pan_ShowPic = New AVCHDConverter.CustContrls.DoubleBufferedPanel()
+        Me.Pan_ShowPic = New WELVALIX.Controls.DoubleBufferedPanel()
         Me.Pic_Roll = New System.Windows.Forms.PictureBox()
         Me.Timer_ImageMove = New System.Windows.Forms.Timer(Me.components)
         Me.Btn_Left = New WELVALIX.Controls.ImageButton()
@@ -164,9 +164,9 @@ Partial Class ImagePreviewList
         Me.ResumeLayout(False)
 
     End Sub
-    Public WithEvents Pan_ImageBorder As AVCHDConverter.CustContrls.DoubleBufferedPanel
+    Public WithEvents Pan_ImageBorder As WELVALIX.Controls.DoubleBufferedPanel
     Public WithEvents Btn_Delete As WELVALIX.Controls.ImageButton
-    Public WithEvents Pan_ShowPic As AVCHDConverter.CustContrls.DoubleBufferedPanel
+    Public WithEvents Pan_ShowPic As WELVALIX.Controls.DoubleBufferedPanel
     Public WithEvents Pic_Roll As System.Windows.Forms.PictureBox
     Private WithEvents Timer_ImageMove As System.Windows.Forms.Timer
     Public WithEvents Btn_Left As WELVALIX.Controls.ImageButton

@@ -514,8 +514,20 @@ Partial Public Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Polls the update check started by UpdateNew. Once it is done the timer stops; a newer
+    ''' version is always told, "none" only when the check was asked for from the menu.
+    ''' </summary>
     Public Sub timer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+        If Not isChecked Then Return
+        Dim checkTimer As System.Windows.Forms.Timer = DirectCast(sender, System.Windows.Forms.Timer)
+        checkTimer.Stop()
+        checkTimer.Dispose()
+        If SysUp.IsNew Then
+            ShowMessage.MsgBox.Show("Information", "A new version (" & SysUp.AutoVersion & ") is available.", ShowMessage.MsgBtn.OK, ShowMessage.MsgPicBox.Information, False)
+        ElseIf Not isAutoUpdate Then
+            ShowMessage.MsgBox.Show("Information", "You are using the latest version.", ShowMessage.MsgBtn.OK, ShowMessage.MsgPicBox.Information, False)
+        End If
     End Sub
     Private Sub TitleLab_ParentChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Hooks the new parent's resize so the title stays centred after reparenting.

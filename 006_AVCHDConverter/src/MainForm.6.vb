@@ -207,7 +207,7 @@ Partial Public Class MainForm
         checkTimer.Start()
 
     End Sub
-    Private Sub updateProductToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub updateProductToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles updateProductToolStripMenuItem1.Click
 
         isAutoUpdate = False
         UpdateNew()
@@ -482,7 +482,10 @@ Partial Public Class MainForm
     Private Sub AutoUpdateStart()
 
         Dim appPath As String = String.Empty
-
+        ' NeedUpdate reads UpdateList.xml from ReleaseInfo.UpgradeURL; timer_Tick reads IsNew once
+        ' isChecked is set.
+        SysUp.IsNew = SysUp.NeedUpdate()
+        isChecked = True
 
     End Sub
     Private Sub MainForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown

@@ -53,7 +53,6 @@ Partial Public Class MainForm
     Private Panel_mergeFilesCheck As Panel
     Private Metadata As FrmMetadata
     Private WithEvents BtnMin As ImageButton
-    Private Const MSG_RENDER_END As Integer = 2026
     Private WithEvents Btn_OpenOutPath As ImageButton
     Private WithEvents Btn_OpenPic As ImageButton
     Private OpenVideoDialog As OpenFileDialog

@@ -172,6 +172,7 @@ Module Program
                 If SysSetInfo.SysUserSetInfo.IsRegist = -1 Then
                     MessageBox.Show("System has been broken!", "Error")
                     Application.Exit()
+                    Return
                 End If
                 SysSetInfo.LoadSucess = True
             Catch ex As Exception

@@ -52,6 +52,13 @@ Public Class Regist
         SR = False
     End Sub
 
+    Private Sub Regist_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            mouseOffset = New Point(Left - Control.MousePosition.X, Top - Control.MousePosition.Y)
+            isMouseDown = True
+        End If
+    End Sub
+
     Private Sub Regist_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If isMouseDown Then
             Dim mousePos As Point = Control.MousePosition

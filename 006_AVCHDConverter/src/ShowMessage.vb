@@ -376,6 +376,13 @@ Public Class ShowMessage
         End If
     End Sub
 
+    Private Sub Panel_Top_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            mouseOffset = New Point(Left - Control.MousePosition.X, Top - Control.MousePosition.Y)
+            isMouseDown = True
+        End If
+    End Sub
+
     Private Sub Panel_Buttom_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Pan_Buttom.MouseMove, Pan_Mid.MouseMove, Pan_Top.MouseMove
         If isMouseDown Then
             ' Location becomes the screen cursor plus mouseOffset, so mouseOffset must hold the

@@ -42,7 +42,7 @@ Partial Class TaskViewItem
         Me.Pic_OutName = New System.Windows.Forms.PictureBox()
         Me.Pic_Thumbnail = New System.Windows.Forms.PictureBox()
         Me.Txt_OutName = New System.Windows.Forms.TextBox()
-        Me.pan_operation = New AVCHDConverter.CustContrls.DoubleBufferedPanel()
+        Me.pan_operation = New WELVALIX.Controls.DoubleBufferedPanel()
         Me.Btn_ConvertType = New WELVALIX.Controls.ImageButton()
         Me.Pic_ConvertState = New System.Windows.Forms.PictureBox()
         Me.Btn_MoveDown = New WELVALIX.Controls.ImageButton()
@@ -509,7 +509,7 @@ Partial Class TaskViewItem
     Private WithEvents Btn_Delete As WELVALIX.Controls.ImageButton
     Private WithEvents Btn_MoveUp As WELVALIX.Controls.ImageButton
     Public WithEvents Btn_Stop As WELVALIX.Controls.ImageButton
-    Private WithEvents pan_operation As AVCHDConverter.CustContrls.DoubleBufferedPanel
+    Private WithEvents pan_operation As WELVALIX.Controls.DoubleBufferedPanel
     Private WithEvents cmsAudioStreamSelect As System.Windows.Forms.ContextMenuStrip
     Private WithEvents labProgress As WELVALIX.Controls.WELVALIXLabel
     Private WithEvents LabSubTitle As WELVALIX.Controls.WELVALIXLabel
