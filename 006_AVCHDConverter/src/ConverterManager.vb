@@ -346,9 +346,10 @@ Public Class ConverterManager
             ReDim converterItemsInfo(0)
             ' 获取所有视频的详细信息
             Dim mlist As New List(Of MediaItem)
-            For i As Integer = 0 To (_mainForm.TaskView.ItemsList.Count - 1)
-                If _mainForm.TaskView.ItemsList(i).Visible Then
-                    Dim mia() As MediaItem = VideoPlay.GetMediaItemInfoByListItem(_mainForm.TaskView.ItemsList(i))
+            ' The rows were moved out of the view into ItemsTempConverter for the merge item.
+            For i As Integer = 0 To (_mainForm.ItemsTempConverter.Count - 1)
+                If _mainForm.ItemsTempConverter(i).Visible Then
+                    Dim mia() As MediaItem = VideoPlay.GetMediaItemInfoByListItem(_mainForm.ItemsTempConverter(i))
                     mlist.AddRange(mia)
                 End If
             Next
@@ -537,6 +538,13 @@ Public Class ConverterManager
     End Sub
 
     Private Shared Sub StopConverterAll()
+        ' The rows in the run hear that they stopped before the engine's end message, which the
+        ' same message queue brings after it, so the running one doesn't end as SUCCESS.
+        For Each item As TaskViewItem In _mainForm.TaskView.ItemsList
+            If item.ConvertState = ConvertStates.ALLOWCONVERT OrElse item.ConvertState = ConvertStates.CONVERTING Then
+                EncoderDLL.SendMessage(item.Handle, TaskViewItem.MSG_CONVERTER_CHANGE, ConvertStates.STOPED, IntPtr.Zero)
+            End If
+        Next
         EncoderDLL.AbortVideo()
         IsConverting = False
     End Sub

@@ -1143,11 +1143,12 @@ Public Class TaskViewItem
         End If
     End Sub
 	''' <summary>
-	''' The stop button toggles. Its set state cancels the job; otherwise the job is queued again.
+	''' The stop button toggles. Its set state cancels the job (a running one is stopped, which
+	''' aborts it); otherwise the job is queued again.
 	''' </summary>
 	Private Sub Btn_Stop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Stop.Click
 		If Btn_Stop.BtnState Then
-			Me.ConvertState = ConvertStates.FORBIDDEN
+			Me.ConvertState = If(Me.ConvertState = ConvertStates.CONVERTING, ConvertStates.STOPED, ConvertStates.FORBIDDEN)
 		Else
 			Me.ConvertState = ConvertStates.ALLOWCONVERT
 		End If
