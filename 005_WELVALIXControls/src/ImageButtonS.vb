@@ -196,6 +196,7 @@ Public Class ImageButtonS
 
     ''' <summary>
     ''' A selected button (a tab) shows DownImage until it is cleared; clearing shows NormalImage.
+    ''' A state without its image keeps the image shown.
     ''' </summary>
     Public Property Selected() As Boolean
         Get
@@ -203,8 +204,9 @@ Public Class ImageButtonS
         End Get
         Set(ByVal value As Boolean)
             Me._selected = value
-            If Me.Enabled Then
-                Image = If(value AndAlso BackControlImage.DownImage IsNot Nothing, BackControlImage.DownImage, BackControlImage.NormalImage)
+            Dim img As Image = If(value, BackControlImage.DownImage, BackControlImage.NormalImage)
+            If Me.Enabled AndAlso img IsNot Nothing Then
+                Image = img
             End If
         End Set
     End Property
