@@ -16,6 +16,7 @@ Imports System.Threading.Thread
 Imports WELVALIX.SkinsManager
 Imports WELVALIX.Ctrls
 Imports ProFileControls
+Imports ImageButton = WELVALIX.Controls.ImageButton
 Imports WELVALIX.Controls
 Imports System.Resources
 Imports system.Reflection
@@ -77,8 +78,14 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub AddFiles(ByVal files() As String)
+    ''' <summary>
+    ''' Reads each file through the engine, adds a row for each file that passes CheckMediaInfo,
+    ''' and at the end names the rejected files in one message. The splash that StartAddFiles
+    ''' shows while displayProcess is True closes once the last pending batch is done.
+    ''' </summary>
+    Private Sub AddFiles(ByVal files() As String, ByVal displayProcess As Boolean)
         Try
+            isAdding = True
             Dim addMdch As System.Action = Nothing
             Dim addFalid As System.Action = Nothing
             For i As Integer = 0 To files.Length - 1
@@ -105,10 +112,7 @@ Partial Public Class MainForm
                     Dim info As MediaInfoDLL.MediaInfo = CType(Marshal.PtrToStructure(pt, GetType(MediaInfoDLL.MediaInfo)), MediaInfoDLL.MediaInfo)
                     If CheckMediaInfo(info) Then
 
-                        ' Built once and reused for every later accepted file in this batch.
-                        If addMdch Is Nothing Then
-                            addMdch = New System.Action(AddressOf ShowResult.ShowMessage)
-                        End If
+                        addMdch = New System.Action(Sub() AddTaskViewItem(fileName, info, thumbImage))
                         ' AddFiles can run on an adding thread, so Invoke runs the action on the
                         ' UI thread and waits for it.
                         If Me.InvokeRequired Then
@@ -122,22 +126,28 @@ Partial Public Class MainForm
                 End If
 
                 ' Reached when GetMediaInfo fails, returns no info, or CheckMediaInfo rejects the
-                ' file; each such file gets its own modal message.
+                ' file; the file is named in the summary after the loop.
                 LogManager.WriteLineError("Filed to add file, file name:" + file)
+                erroyFiles.Add(file)
+            Next
+            If erroyFiles.Count > 0 Then
+                addFalid = New System.Action(Sub() ShowResult.ShowMessage(erroyFiles))
                 If Me.InvokeRequired Then
-                    addFalid = New System.Action(Sub() ShowMessage.MsgBox.Show("Information", "File add fail:" + ControlChars.NewLine + file, MsgBtn.OK, MsgPicBox.Error, False))
                     Me.Invoke(addFalid)
                 Else
-                    ShowMessage.MsgBox.Show("Information", "File add fail:" + ControlChars.NewLine + file, MsgBtn.OK, MsgPicBox.Error, False)
+                    addFalid.Invoke()
                 End If
-            Next
+            End If
+            LastConvertOptionChanged()
         Finally
+            erroyFiles.Clear()
+            isAdding = False
 
-
-            ' Runs even when an exception ends the loop, so this thread always leaves the pending
-            ' list.
-            If _lstAddFiles.Contains(CurrentThread) Then
-                _lstAddFiles.Remove(CurrentThread)
+            ' Runs even when an exception ends the loop, so this batch always leaves the pending
+            ' list. AddFiles runs on the UI thread while its adding thread waits in Invoke, and
+            ' the batches run in the order they were queued, so this batch's entry is the oldest.
+            If _lstAddFiles.Count > 0 Then
+                _lstAddFiles.RemoveAt(0)
             End If
 
 
@@ -150,6 +160,52 @@ Partial Public Class MainForm
                 End If
             End If
         End Try
+    End Sub
+    ''' <summary>
+    ''' Builds the row of one accepted file and puts it last in the queue: the whole clip, its
+    ''' default audio stream, the full frame as crop, the name without extension as output name and
+    ''' the selected row's profile (or the one last chosen when nothing is selected). The first row
+    ''' added to an empty selection becomes the selected one.
+    ''' </summary>
+    Private Sub AddTaskViewItem(ByVal fileName As String, ByVal info As MediaInfoDLL.MediaInfo, ByVal thumbImage As String)
+        Dim item As New TaskViewItem
+        Dim mediaItem As New MediaInfoDLL.MediaItem
+        mediaItem.Cbsize = Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem))
+        mediaItem.FileName = fileName
+        mediaItem.Info = info
+        mediaItem.MediaStartPos = 0
+        mediaItem.MediaEndPos = info.m_Duration
+        mediaItem.VideoDisable = If(info.m_bVideoStream = 0, 1, 0)
+        mediaItem.AudioDisable = If(info.m_AudioSteamCnt > 0, 0, 1)
+        mediaItem.AudioStreamIndex = info.m_defaultAudioStream
+        mediaItem.CropW = info.m_Width
+        mediaItem.CropH = info.m_Height
+        mediaItem.Volume = 1.0!
+        item.ItemConfigInfo.MediaItemInfo = mediaItem
+        item.IsShowMetaBtn = Me.TaskView.isShowMetaBtn
+        item.VideoOutName = Path.GetFileNameWithoutExtension(fileName)
+        If Me.TaskView.SelectedItem IsNot Nothing Then
+            item.ConverterTypeId = Me.TaskView.SelectedItem.ConverterTypeId
+        Else
+            item.ConverterTypeId = AppInfo.SysSetInfo.SysUserSetInfo.VideTypeId
+        End If
+
+        Dim streams As New Dictionary(Of Integer, String)
+        For i As Integer = 0 To info.m_AudioSteamCnt - 1
+            streams.Add(i, info.m_AudioStreamInfo(i).m_audioStreamName)
+        Next
+        item.SetAudioStreamArr(streams, info.m_defaultAudioStream)
+
+        ' GetMediaInfo leaves a frame at thumbImage for a video; failing that, a frame is taken
+        ' one second in.
+        If mediaItem.VideoDisable = 0 Then
+            item.ThumbnailImagePath = If(File.Exists(thumbImage), thumbImage, GetNewImage(item))
+        End If
+
+        Me.TaskView.AddItem(item, Me.TaskView.ItemsList.Count)
+        If Me.TaskView.SelectedItem Is Nothing Then
+            Me.TaskView.SelectedItem = item
+        End If
     End Sub
     Private Sub Check_Resolution()
         Dim IsShow As Boolean = False

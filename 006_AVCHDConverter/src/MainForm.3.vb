@@ -260,7 +260,6 @@ Partial Public Class MainForm
                 Dim i As Integer = 6
                 While i < AppInfo.SysSetInfo.SysUserSetInfo.RecentList.Count
                     AppInfo.SysSetInfo.SysUserSetInfo.RecentList.RemoveAt(i)
-                    i += 1
                 End While
             End If
 

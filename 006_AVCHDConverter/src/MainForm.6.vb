@@ -578,6 +578,13 @@ Partial Public Class MainForm
 
 
 #Region "Initialize file folder and available converters"
+    ''' <summary>
+    ''' Started on its own thread by MainForm_Load once the settings have loaded: loads the profile
+    ''' catalogue and hooks up its popup.
+    ''' </summary>
+    Private Sub Init()
+        InitFileFolder()
+    End Sub
     Private Sub InitFileFolder()
         Try
 

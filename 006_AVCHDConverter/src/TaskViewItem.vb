@@ -179,7 +179,7 @@ Public Class TaskViewItem
 		ConverterManager.FunctionIdens = 2
 	End Sub
 	Private Sub Btn_ConvertType_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs)
-		Dim screenPoint As Point = Me.PointToScreen(Btn_ConvertType.Location)
+		Dim screenPoint As Point = Btn_ConvertType.Parent.PointToScreen(Btn_ConvertType.Location)
 		' The profile popup opens to the right of the button when the button is on the left half
 		' of the primary screen. Otherwise it opens 430 pixels to the left. For example, on a
 		' 1920-wide work area, a button at X 700 opens to its right.
@@ -416,7 +416,7 @@ Public Class TaskViewItem
 						Dim mii As MediaInfoDLL.MediaItem = Me.ItemConfigInfo.MediaItemInfo
                         cpt.Width = mii.CropW
                         mii = Me.ItemConfigInfo.MediaItemInfo
-                        cpt.Height = mii.CropW
+                        cpt.Height = mii.CropH
                     ElseIf ResolutionStr = "Smart-Fit" Then
                         ' Zero width and height mean "choose automatically" to
                         ' _itemConfigInfo_Changed.
