@@ -4,10 +4,12 @@
 set -e
 cd "$(dirname "$0")/.."
 bash scripts/build.sh
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+# The runner runs from the tests' folder, so Application.StartupPath is that folder, as it is the program's.
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.{console.exe,console.exe.config,runner.*.dll} tests/bin/Debug/
+runner=tests/bin/Debug/xunit.console.exe
 set +e
-MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" xvfb-run -a mono "$runner" tests/bin/Debug/AVCHDConverter.Tests.dll \
-  -noshadow -xml tests/bin/TestResults.xml
+MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/lib/libwinpath.so" PATH="$PWD/stubs/bin:$PATH" xvfb-run -a mono "$runner" tests/bin/Debug/AVCHDConverter.Tests.dll \
+  -noshadow -parallel none -xml tests/bin/TestResults.xml
 code=$?
 set -e
 python3 - tests/bin/TestResults.xml <<'PY'

@@ -22,14 +22,14 @@ Partial Class ProfileBox
     ' Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btn_down = New ProFileControls.ImageButton()
-        Me.btn_search = New ProFileControls.ImageButton()
-        Me.btn_up = New ProFileControls.ImageButton()
+        Me.btn_down = New WELVALIX.Controls.ImageButton()
+        Me.btn_search = New WELVALIX.Controls.ImageButton()
+        Me.btn_up = New WELVALIX.Controls.ImageButton()
         Me.Txt_search = New System.Windows.Forms.TextBox()
         Me.pan_device = New System.Windows.Forms.Panel()
         Me.pan_format = New System.Windows.Forms.Panel()
         Me.pan_sub = New System.Windows.Forms.Panel()
-        Me.btn_custom = New ProFileControls.ImageButton()
+        Me.btn_custom = New WELVALIX.Controls.ImageButton()
         Me.SuspendLayout()
         '
         'btn_down

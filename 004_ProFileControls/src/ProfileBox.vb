@@ -300,7 +300,7 @@ Public Class ProfileBox
                                                           "w={2}, h={3}, group_h={4}.", _
                                                           item.Location.X, item.Location.Y, _
                                                           item.Width, item.Height, Me.Group_item_height), _
-                                            MessageManager.InfoType.Information)
+                                            MessageManager.InfoType.INFO)
 
         Return True
     End Function
@@ -802,7 +802,7 @@ Public Class ProfileBox
             MessageManager.LogManager.WriteLineError("Failed to search items, error " & ex.Message)
         End Try
 
-        MessageManager.LogManager.WriteLine("Search profile, count = " & results.Count & ".", MessageManager.InfoType.Information)
+        MessageManager.LogManager.WriteLine("Search profile, count = " & results.Count & ".", MessageManager.InfoType.INFO)
 
         ' Ranks by more keywords matched, then title hits before description-only hits, then an
         ' earlier first matching keyword. List.Sort is not stable, so full ties have no fixed

@@ -73,7 +73,7 @@ Partial Public Class ProfileManager
     Private Sub AddGroupItems(groups As ProfileGroup())
         For Each group As ProfileGroup In groups
             Dim item As New ProfileBoxItem With {
-                .Type = If(group.type = 2, ItemType.Device, ItemType.Format),
+                .Type = If(group.type = 2, ItemType.DeviceGroup, ItemType.FormatGroup),
                 .ID = group.id,
                 .ThumbnailsImage = _groupImages(group.icon).Image,
                 .Title = group.title, .ShowDescription = False
