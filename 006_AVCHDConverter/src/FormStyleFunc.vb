@@ -67,7 +67,7 @@ Friend Class FormStyleFunc
         ' LoadSkinInfo always passes an empty name, so it always loads en_us.lan.
         If String.IsNullOrEmpty(LanguageNameStr) Then LanguageNameStr = "en_us"
         Dim list As New CommonLibrary.StringList()
-        list.LoadFromFile(Application.StartupPath & "\Lang\" & LanguageNameStr & ".lan")
+        list.LoadFromFile(Application.StartupPath & "\lang\" & LanguageNameStr & ".lan")
         For i As Integer = 0 To SelFrm.Controls.Count - 1
             If TypeOf SelFrm.Controls(i) Is Panel Then
                 ChangControl(SelFrm, SelFrm.Controls(i), list)
