@@ -425,7 +425,7 @@ Public Class ConverterManager
                 Dim curMetaType As MetadataType = MetadataType.MetadataType_NONE
                 Try
                     '获取Meta相应的类型
-                    curMetaType = CType([Enum].Parse(GetType(MetadataType), currentField.Name.ToUpper), MetadataType)
+                    curMetaType = CType([Enum].Parse(GetType(MetadataType), currentField.Name.ToUpper.Replace("TRUCK", "TRACK")), MetadataType)
                     If currentField.Name.ToUpper = MetadataType.IMAGEPATH.ToString AndAlso File.Exists(info.ToString) Then
                         ' Cover images that are not .jpg are re-saved as JPEG next to the
                         ' original, and that path is used instead.

@@ -217,7 +217,7 @@ Partial Public Class FrmEditVideo
 #End Region
 
 #Region "Event"
-    Private Sub play_Progress_Tick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub play_Progress_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles play_Progress.Tick
         play_Bar.Value = EncoderDLL.GetCurrentTime
         ' At or past the end, playback seeks back to 0, so the preview loops.
         If play_Bar.Value >= play_Bar.MaxValue Then

@@ -181,7 +181,7 @@ Partial Public Class FrmEditVideo
         Cmb_ViewTypes.SelectedValue = Fix(_items(0).ItemConfigInfo.MediaItemInfo.ViewType)
 
 
-        Cmb_ViewTypes.Tag = "EffectID"
+        Cmb_Effect.Tag = "EffectID"
         Dim enumFields1 As FieldInfo() = GetType(Effects).GetFields(BindingFlags.[Public] Or BindingFlags.[Static])
         Dim WELVALIXItems1 As WELVALIX.Controls.WELVALIXComboboxItem() = New WELVALIX.Controls.WELVALIXComboboxItem(enumFields1.Length - 1) {}
 

@@ -42,6 +42,15 @@ Partial Public Class FrmEditVideo
     Private Const MSG_CROP_CHANGE As Integer = &H7EB
     Private Const MSG_WATERMARK_CHANGE As Integer = &H7EC
 
+    ''' <summary>
+    ''' What changed in a crop or watermark rectangle; the two may be combined with Or.
+    ''' </summary>
+    <Flags()> _
+    Private Enum CropWatermarkChangeEnum
+        LOCATION_CHANGED = 1
+        SIZE_CHANGED = 2
+    End Enum
+
 #End Region
 
     Private _isSetValue As Boolean
@@ -57,8 +66,30 @@ Partial Public Class FrmEditVideo
     Private _timerRun As Boolean
     Private isWater As Boolean
     Private offset As Integer
-    Private play_Progress As System.Windows.Forms.Timer
+    Private WithEvents play_Progress As New System.Windows.Forms.Timer
     Private startX As Integer
     Private StartY As Integer
+
+    ''' <summary>
+    ''' Opens the editor on the rows that are converted (the visible ones), with the 3D tab in
+    ''' front when is3D, else the crop tab. On OK, Btn_Ok_Click has written each edited MediaItem
+    ''' and watermark choice back to its row, from where the conversion takes them.
+    ''' </summary>
+    Public Overloads Function ShowDialog(ByVal items As List(Of TaskViewItem), ByVal is3D As Boolean) As DialogResult
+        _items = items.FindAll(Function(itm As TaskViewItem) itm.Visible)
+        _itemOptions = New List(Of MediaItem)
+        _itemWaterSelect = New List(Of Integer)
+        For Each itm As TaskViewItem In _items
+            _itemOptions.Add(itm.ItemConfigInfo.MediaItemInfo)
+            _itemWaterSelect.Add(itm.ItemConfigInfo.WatermarkSelect)
+        Next
+        ImgPList.Clear()
+        If is3D Then
+            SetTab(Pan_Tab3DEffect, Btn_Tab3DEffect)
+        Else
+            SetTab(Pan_TabCrop, Btn_TabCrop)
+        End If
+        Return MyBase.ShowDialog()
+    End Function
 
 End Class

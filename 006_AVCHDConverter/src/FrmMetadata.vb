@@ -82,6 +82,33 @@ Public Partial Class FrmMetadata
 
 #End Region
 
+    ''' <summary>
+    ''' Opens the dialog on the rows that are converted (the visible ones). A row's tags are read
+    ''' from its file through the engine the first time, or again when reload is True; afterwards
+    ''' the row's own edited tags are shown. On OK the tags go to the rows, and are written into
+    ''' the outputs after conversion.
+    ''' </summary>
+    Public Overloads Function ShowDialog(ByVal items As List(Of TaskViewItem), ByVal reload As Boolean) As DialogResult
+        Me.isCan = False
+        _items = items.FindAll(Function(itm As TaskViewItem) itm.Visible)
+        _itemOptions = New List(Of MetaData)
+        For Each itm As TaskViewItem In _items
+            Dim data As MetaData = itm.ItemConfigInfo.MetaDatInfo
+            If reload OrElse Not itm.ItemConfigInfo.IsLoadMetaInfo Then
+                data = New MetaData()
+                Dim tags As New MetaDataInfos()
+                If VideoPlay.GetMetaDataInfo(tags, itm.ItemConfigInfo.MediaItemInfo.FileName) = 0 Then
+                    For i As Integer = 0 To tags.count - 1
+                        Me.SetData(tags, tags.metaDataInfoArr(i), i, data)
+                    Next
+                End If
+            End If
+            _itemOptions.Add(data)
+        Next
+        Me.ImgPList.Clear()
+        Return MyBase.ShowDialog()
+    End Function
+
 #Region "Trigger Evnet"
 
 
@@ -397,7 +424,7 @@ Public Partial Class FrmMetadata
     ''' </summary>
     Private Sub ClearControlDataByPanel(ByVal parentPanel As System.Windows.Forms.Control)
         For Each control As Windows.Forms.Control In parentPanel.Controls
-            If control.GetType().ToString() = "VideoConVerter.WELVALIXTextBox" Then
+            If control.GetType().ToString() = "WELVALIX.Controls.WELVALIXTextBox" Then
                 control.Text = ""
             ElseIf control.GetType().ToString() = "System.Windows.Forms.ComboBox" Then
                 Dim comboBox As Windows.Forms.ComboBox = TryCast(control, Windows.Forms.ComboBox)
@@ -976,7 +1003,7 @@ Public Partial Class FrmMetadata
 #Region "Video Option"
 
     Private Sub Txt_Video_Description_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Txt_Video_Description.TextChanged
-        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count OrElse Me.isCan Then
+        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
             Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
             vInfo.Description = Me.Txt_Video_Description.Text
             _itemOptions(Me.ImgPList.SelectedIndex) = vInfo
@@ -984,7 +1011,7 @@ Public Partial Class FrmMetadata
     End Sub
 
     Private Sub Txt_Video_EpisodeID_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Txt_Video_EpisodeID.TextChanged
-        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count OrElse Me.isCan Then
+        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
             Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
             vInfo.TV_Episode_ID = Me.Txt_Video_EpisodeID.Text.Trim
             _itemOptions(Me.ImgPList.SelectedIndex) = vInfo
@@ -992,7 +1019,7 @@ Public Partial Class FrmMetadata
     End Sub
 
     Private Sub Txt_Video_EpisodeName_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Txt_Video_EpisodeName.TextChanged
-        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count OrElse Me.isCan Then
+        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
             Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
             vInfo.TV_Episode = Me.Txt_Video_EpisodeName.Text.Trim
             _itemOptions(Me.ImgPList.SelectedIndex) = vInfo
@@ -1000,7 +1027,7 @@ Public Partial Class FrmMetadata
     End Sub
 
     Private Sub Txt_Video_SeasonNumbert_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Txt_Video_SeasonNumber.TextChanged
-        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count OrElse Me.isCan Then
+        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
             Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
             vInfo.TV_Season = Me.Txt_Video_SeasonNumber.Text.Trim
             _itemOptions(Me.ImgPList.SelectedIndex) = vInfo
@@ -1008,7 +1035,7 @@ Public Partial Class FrmMetadata
     End Sub
 
     Private Sub Txt_Video_Show_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Txt_Video_Show.TextChanged
-        If Me.ImgPList.SelectedIndex >= 0 AndAlso (Me.ImgPList.SelectedIndex < _itemOptions.Count OrElse Me.isCan) Then
+        If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
             Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
             vInfo.TV_Show_Name = Me.Txt_Video_Show.Text.Trim
             _itemOptions(Me.ImgPList.SelectedIndex) = vInfo

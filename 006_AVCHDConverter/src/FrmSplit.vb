@@ -32,6 +32,20 @@ Public Class FrmSplit
 
     Private Const WM_SIZE As Integer = &H5
 
+    ''' <summary>
+    ''' Opens the dialog on the rows that are converted (the visible ones), each with its split
+    ''' setting. On OK the settings are on the rows, and the conversion cuts each row into parts.
+    ''' </summary>
+    Public Overloads Function ShowDialog(ByVal items As List(Of TaskViewItem)) As DialogResult
+        _items = items.FindAll(Function(itm As TaskViewItem) itm.Visible)
+        _splitOption = New List(Of SplitOption)
+        For Each itm As TaskViewItem In _items
+            _splitOption.Add(New SplitOption(itm.SplitByTime, itm.SplitByNumber))
+        Next
+        Me.ImgPList.Clear()
+        Return MyBase.ShowDialog()
+    End Function
+
     Protected Overrides Sub DefWndProc(ByRef m As System.Windows.Forms.Message)
 
         ' A wParam of 0 is SIZE_RESTORED; the form is hidden and Timer_Start fades it back in.

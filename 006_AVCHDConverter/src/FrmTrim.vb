@@ -288,6 +288,20 @@ Public Class FrmTrim
 		Return count = 1
 	End Function
 
+	''' <summary>
+	''' Opens the dialog on the queued items. On OK it returns one TrimInfo per top-level item, in
+	''' list order, and sets specificIndex to the piece selected last; otherwise Nothing.
+	''' </summary>
+	Public Overloads Function ShowDialog(ByVal items As List(Of TaskViewItem), ByRef specificIndex As Integer) As List(Of TrimInfo)
+		LoadVideoInfo(items)
+		ImgPList.Clear()
+		If MyBase.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+			Return Nothing
+		End If
+		specificIndex = TrimItemsListView.SelectedIndex
+		Return _trimInfo
+	End Function
+
 	Private Sub LoadVideoInfo(ByVal items As List(Of TaskViewItem))
 		Me._items = New List(Of TaskViewItem)()
 		Me._trimInfo = New List(Of TrimInfo)()

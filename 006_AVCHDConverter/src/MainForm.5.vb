@@ -453,6 +453,7 @@ Partial Public Class MainForm
 
     Private Sub prepertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles prepertiesToolStripMenuItem.Click
         Dim propertyForm As New FrmFileInfo()
+        propertyForm.mainForm = Me
         propertyForm.ShowDialog()
     End Sub
 

@@ -465,7 +465,7 @@ Partial Public Class MainForm
 
 #Region "SplitVideo"
 
-    Private Sub Btn_Split_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Split.Click
+    Private Sub Btn_Split_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Split.Click, SplitMenuItem.Click, splitToolStripMenuItem.Click
         StopBtn_Click(Nothing, Nothing)
         If _fs Is Nothing Then
             _fs = New FrmSplit()
