@@ -282,10 +282,6 @@ Public Class ElementObject
                     btnCheck.NoBtnDisabled = GetPicBmp(EDisabled, EImage)
                 End If
             ElseIf TypeOf control Is ImagePreviewList Then
-                Dim pic As Form1 = New Form1
-                pic.PictureBox1.Image = GetPicBmpT(ElementIPImgL)
-                pic.ShowDialog()
-
                 ' The preview list's child buttons, roll picture and panel are placed from their
                 ' own rectangles in the skin file, not from the list's position.
                 Dim ipl As ImagePreviewList

@@ -5,7 +5,7 @@
 ''' added.
 ''' </summary>
 Public Class TaskView
-    Inherits Panel
+    Inherits UserControl
 
     ''' <summary>
     ''' The four state images of one row button.

@@ -4,7 +4,7 @@
 ''' of the piece in the item's timespans; Count counts only the rows shown.
 ''' </summary>
 Public Class TrimListView
-    Inherits Panel
+    Inherits UserControl
 
     Private _items As New List(Of TrimItem)
     Private _selectedItem As TrimItem
