@@ -776,7 +776,7 @@ Partial Class FrmMetadata
         '
         Me.ImgPList.BackColor = System.Drawing.Color.Transparent
         Me.ImgPList.CanDelete = False
-        Me.ImgPList.ElementImgSize = New System.Drawing.Size(0, 0)
+        Me.ImgPList.ElementImgSize = New System.Drawing.Size(48, 36)
         Me.ImgPList.ElementSpacing = 4
         Me.ImgPList.Location = New System.Drawing.Point(62, 18)
         Me.ImgPList.Name = "ImgPList"

@@ -173,7 +173,7 @@ Partial Class FrmSplit
         '
         Me.ImgPList.BackColor = System.Drawing.Color.Transparent
         Me.ImgPList.CanDelete = False
-        Me.ImgPList.ElementImgSize = New System.Drawing.Size(0, 0)
+        Me.ImgPList.ElementImgSize = New System.Drawing.Size(48, 36)
         Me.ImgPList.ElementSpacing = 2
         Me.ImgPList.Location = New System.Drawing.Point(106, 12)
         Me.ImgPList.Name = "ImgPList"

@@ -713,7 +713,7 @@ Partial Class FrmTrim
         'ImgPList
         '
         Me.ImgPList.CanDelete = False
-        Me.ImgPList.ElementImgSize = New System.Drawing.Size(0, 0)
+        Me.ImgPList.ElementImgSize = New System.Drawing.Size(48, 36)
         Me.ImgPList.ElementSpacing = 2
         Me.ImgPList.Location = New System.Drawing.Point(145, 12)
         Me.ImgPList.Name = "ImgPList"
