@@ -179,6 +179,7 @@ Module Program
                 MessageBox.Show("Failed to in Initialization, error:" & vbLf _
                                 & ex.Message, "Error")
                 Application.Exit()
+                Return
             End Try
 
 
