@@ -1,0 +1,187 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.InteropServices
+Imports AVCHDConverter
+Imports AVCHDConverter.MediaInfoDLL
+Imports Xunit
+
+''' <summary>
+''' The dialogs MainForm opens on the queued rows (Trim, Split, Metadata), driven as a user drives
+''' them, and the rules their results follow into the conversion.
+''' </summary>
+<Collection("WinForms")>
+Public Class DialogTests
+
+    Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "dialogs_" & Guid.NewGuid().ToString("N"))
+
+    ''' <summary>
+    ''' A 12 s 320x240 clip with a tone; extra is put before the output name (e.g. tags).
+    ''' </summary>
+    Private Shared Function Clip(ByVal name As String, Optional ByVal extra As String = "") As String
+        Directory.CreateDirectory(Dir)
+        Dim f As String = Path.Combine(Dir, name)
+        Dim p = Process.Start(New ProcessStartInfo("ffmpeg", String.Format("-v error -y -f lavfi -i testsrc=s=320x240:r=25:d=12 -f lavfi -i sine=d=12 -c:v mpeg4 -c:a aac -shortest {0} ""{1}""", extra, f)) With {.UseShellExecute = False})
+        p.WaitForExit()
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' A queue row for the file, built as MainForm.AddTaskViewItem builds it.
+    ''' </summary>
+    Private Shared Function Row(ByVal file As String) As TaskViewItem
+        Dim p As IntPtr
+        Assert.Equal(0, Utility.EncoderDLL.GetMediaInfo(Marshal.StringToHGlobalUni(file), Marshal.StringToHGlobalUni(file & ".bmp"), p, 1))
+        Dim info As MediaInfo = CType(Marshal.PtrToStructure(p, GetType(MediaInfo)), MediaInfo)
+        Dim m As New MediaItem With {.Cbsize = Marshal.SizeOf(GetType(MediaItem)), .FileName = file, .Info = info, _
+                                     .MediaEndPos = info.m_Duration, .CropW = info.m_Width, .CropH = info.m_Height, .Volume = 1.0!}
+        If ConverterManager.ConvertProFile Is Nothing Then
+            ConverterManager.ConvertProFile = New ProFileControls.ProfileManager()
+            ConverterManager.ConvertProFile.InitControl()
+            ConverterManager.ConvertProFile.InitImage(Application.StartupPath & "\skins\ProfileIcons.xml")
+            ConverterManager.ConvertProFile.InitGroup(Application.StartupPath & "\Group.xml")
+            ConverterManager.ConvertProFile.InitInfo(Application.StartupPath & "\profile")
+        End If
+        ' MP4 Video, as chosen in the profile list.
+        Dim item As New TaskViewItem With {.VideoOutName = Path.GetFileNameWithoutExtension(file), .ConverterTypeId = 101}
+        item.ItemConfigInfo.MediaItemInfo = m
+        item.Show()
+        Return item
+    End Function
+
+    ''' <summary>
+    ''' Runs act once the dialog is on screen (the dialog's Load has filled it).
+    ''' </summary>
+    Private Shared Sub WhenShown(ByVal dialog As Form, ByVal act As Action)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               If dialog.Visible Then
+                                   t.Stop()
+                                   act()
+                               End If
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function Ctl(ByVal f As Form, ByVal name As String) As Control
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    ''' <summary>
+    ''' A click as the user gives it: the control's Click event.
+    ''' </summary>
+    Private Shared Sub Click(ByVal f As Form, ByVal name As String)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ctl(f, name), {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub TrimGivesTheKeptPiecesAndRefusesAStartPastTheEnd()
+        Dim item As TaskViewItem = Row(Clip("trim.mp4"))
+        Dim dialog As New FrmTrim()
+        Dim refused As String = Nothing
+        WhenShown(dialog, Sub()
+                              dialog.EndTimeForSetTemp = 4000000
+                              Click(dialog, "Btn_SetEndTimeOk")
+                              dialog.StartTimeForSetTemp = 6000000
+                              Click(dialog, "Btn_SetStartTimeOk")
+                              refused = Ctl(dialog, "Lab_ShowStartTime").Text
+                              Click(dialog, "Btn_AddClip")
+                              dialog.StartTimeForSetTemp = 6000000
+                              Click(dialog, "Btn_SetStartTimeOk")
+                              dialog.EndTimeForSetTemp = 10000000
+                              Click(dialog, "Btn_SetEndTimeOk")
+                              Click(dialog, "Btn_AddClip")
+                              Click(dialog, "Btn_DelClip")
+                              CObj(Ctl(dialog, "Chk_MergeFiles")).Checked = False
+                              Click(dialog, "Btn_Ok")
+                          End Sub)
+        Dim specificIndex As Integer = -1
+        Dim result As List(Of TrimInfo) = dialog.ShowDialog(New List(Of TaskViewItem) From {item}, specificIndex)
+
+        Assert.Equal("00:00:00", refused)
+        Assert.Single(result)
+        Assert.False(result(0).IsMerge)
+        Dim kept As List(Of VideoTimespan) = result(0).ItemTimespans.FindAll(Function(t) t.IsSave)
+        Assert.Equal({0L, 6000000L}, kept.ConvertAll(Function(t) t.StartTime))
+        Assert.Equal({4000000L, 10000000L}, kept.ConvertAll(Function(t) t.EndTime))
+        Assert.Equal({"trim_segment01", "trim_segment02"}, kept.ConvertAll(Function(t) t.OutName))
+        ' The deleted third piece stays, not kept, so piece indexes still match the list rows.
+        Assert.Equal(3, result(0).ItemTimespans.Count)
+        Assert.Equal(1, specificIndex)
+    End Sub
+
+    <Fact>
+    Public Sub MergedPiecesBecomeTheSegmentsOfOneOutput()
+        Dim item As TaskViewItem = Row(Clip("merge.mp4"))
+        Dim m As MediaItem = item.ItemConfigInfo.MediaItemInfo
+        m.FadeIn_length = 1
+        m.FadeOut_length = 1
+        item.ItemConfigInfo.MediaItemInfo = m
+        Dim spans As New List(Of VideoTimespan) From {New VideoTimespan(0, 4000000, "a"), New VideoTimespan(6000000, 10000000, "b")}
+        GetType(TaskViewItem).GetProperty("MediaTimespans", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(item, spans, Nothing)
+
+        Dim segments As MediaItem() = VideoPlay.GetMediaItemInfoByListItem(item)
+
+        Assert.Equal({0L, 6000000L}, Array.ConvertAll(segments, Function(s) s.MediaStartPos))
+        Assert.Equal({4000000L, 10000000L}, Array.ConvertAll(segments, Function(s) s.MediaEndPos))
+        ' The fade-in plays at the start of the first piece only, the fade-out at the end of the last.
+        Assert.Equal({1, 0}, Array.ConvertAll(segments, Function(s) s.FadeIn_length))
+        Assert.Equal({0, 1}, Array.ConvertAll(segments, Function(s) s.FadeOut_length))
+    End Sub
+
+    <Fact>
+    Public Sub SplitTakesAPartCountUpToOnePerSecond()
+        Dim first As TaskViewItem = Row(Clip("split.mp4"))
+        Dim second As TaskViewItem = Row(Clip("split2.mp4"))
+        second.SplitByTime = 3
+        Dim dialog As New FrmSplit()
+        Dim afterTooMany As String = Nothing
+        WhenShown(dialog, Sub()
+                              CObj(Ctl(dialog, "Rdo_splitByNum")).Checked = True
+                              Ctl(dialog, "Txt_splitByNum").Text = "13"
+                              afterTooMany = Ctl(dialog, "Txt_splitByNum").Text
+                              Ctl(dialog, "Txt_splitByNum").Text = "2"
+                              Click(dialog, "Btn_Ok")
+                          End Sub)
+        Assert.Equal(DialogResult.OK, dialog.ShowDialog(New List(Of TaskViewItem) From {first, second}))
+
+        ' 13 parts of a 12 s clip is refused and the box is emptied.
+        Assert.Equal("", afterTooMany)
+        Assert.Equal(2, first.SplitByNumber)
+        Assert.Equal(0, first.SplitByTime)
+        ' The row not shown keeps its own setting.
+        Assert.Equal(3, second.SplitByTime)
+    End Sub
+
+    <Fact>
+    Public Sub MetadataReadsTheFileTagsAndSendsTheEditedOnesUnderTheEngineKeys()
+        Dim item As TaskViewItem = Row(Clip("tags.mp4", "-metadata title=Old -metadata artist=Band -metadata track=3/12"))
+        ' Where the settings put the cover pictures the engine reads out.
+        AppInfo.SysSetInfo.SysUserSetInfo.MetaDataNewPicture = Dir & Path.DirectorySeparatorChar
+        Dim dialog As New FrmMetadata()
+        Dim shownTitle As String = Nothing
+        WhenShown(dialog, Sub()
+                              shownTitle = Ctl(dialog, "Txt_Audio_Title").Text
+                              Ctl(dialog, "Txt_Audio_Title").Text = "New"
+                              Click(dialog, "Btn_OK")
+                          End Sub)
+        Assert.Equal(DialogResult.OK, dialog.ShowDialog(New List(Of TaskViewItem) From {item}, False))
+
+        Assert.Equal("Old", shownTitle)
+        Dim data As MetaData = item.ItemConfigInfo.MetaDatInfo
+        Assert.Equal("New", data.Title)
+        Assert.Equal("Band", data.Arist)
+        Assert.Equal("3/12", data.TruckNumber)
+
+        Dim count As Integer
+        Dim tags As MetaDataInfo() = CType(GetType(ConverterManager).GetMethod("GetMetaInfo", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {data, count}), MetaDataInfo())
+        Dim sent As New Dictionary(Of MetadataType, String)
+        For Each t As MetaDataInfo In tags
+            If t.value IsNot Nothing Then sent(t.key) = Text.Encoding.UTF8.GetString(t.value).TrimEnd(Chr(0))
+        Next
+        Assert.Equal("New", sent(MetadataType.TITLE))
+        Assert.Equal("Band", sent(MetadataType.ARIST))
+        Assert.Equal("3/12", sent(MetadataType.TRACKNUMBER))
+        ' Empty fields are not sent.
+        Assert.False(sent.ContainsKey(MetadataType.ALBUM))
+    End Sub
+End Class
