@@ -129,6 +129,34 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub EditCropsAndSetsTheVolumeOfTheRowAndCapsFadesToTheClip()
+        Dim item As TaskViewItem = Row(Clip("edit.mp4"))
+        Dim dialog As New FrmEditVideo()
+        Dim fadeOut As String = Nothing
+        WhenShown(dialog, Sub()
+                              CType(Ctl(dialog, "Num_Left"), NumericUpDown).Value = 40
+                              CType(Ctl(dialog, "Num_Right"), NumericUpDown).Value = 40
+                              CType(Ctl(dialog, "Num_Top"), NumericUpDown).Value = 21
+                              CType(Ctl(dialog, "Num_Bottom"), NumericUpDown).Value = 20
+                              CObj(Ctl(dialog, "Track_Volume")).Value = 50
+                              ' 8 s in and 8 s out do not fit in 12 s: the fade-out is cut to 4 s.
+                              CObj(Ctl(dialog, "Track_VolumeFadeIn")).Value = 800
+                              CObj(Ctl(dialog, "Track_VolumeFadeOut")).Value = 800
+                              fadeOut = Ctl(dialog, "LabShowFadeOut").Text
+                              Click(dialog, "Btn_Ok")
+                          End Sub)
+        Assert.Equal(DialogResult.OK, dialog.ShowDialog(New List(Of TaskViewItem) From {item}, False))
+
+        Assert.Equal("4s", fadeOut)
+        Dim m As MediaItem = item.ItemConfigInfo.MediaItemInfo
+        Assert.Equal({40, 21, 240}, {m.CropX, m.CropY, m.CropW})
+        ' 240 - 21 - 20 = 199 rows is rounded down to an even 198 for the encoder.
+        Assert.Equal(198, m.CropH)
+        Assert.Equal(0.5!, m.Volume)
+        Assert.Equal({8, 4}, {m.FadeIn_length, m.FadeOut_length})
+    End Sub
+
+    <Fact>
     Public Sub SplitTakesAPartCountUpToOnePerSecond()
         Dim first As TaskViewItem = Row(Clip("split.mp4"))
         Dim second As TaskViewItem = Row(Clip("split2.mp4"))
