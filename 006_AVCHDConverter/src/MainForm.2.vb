@@ -184,11 +184,15 @@ Partial Public Class MainForm
         item.ItemConfigInfo.MediaItemInfo = mediaItem
         item.IsShowMetaBtn = Me.TaskView.isShowMetaBtn
         item.VideoOutName = Path.GetFileNameWithoutExtension(fileName)
+        Dim typeId As Integer = AppInfo.SysSetInfo.SysUserSetInfo.VideTypeId
         If Me.TaskView.SelectedItem IsNot Nothing Then
-            item.ConverterTypeId = Me.TaskView.SelectedItem.ConverterTypeId
-        Else
-            item.ConverterTypeId = AppInfo.SysSetInfo.SysUserSetInfo.VideTypeId
+            typeId = Me.TaskView.SelectedItem.ConverterTypeId
         End If
+        ' Until a profile has been chosen once, rows take the first one the popup shows.
+        If ConverterManager.ConvertProFile.GetProfileInfo(typeId) Is Nothing AndAlso ConverterManager.ConvertProFile.ProfileInfos_Display.Count > 0 Then
+            typeId = ConverterManager.ConvertProFile.ProfileInfos_Display(0).Id
+        End If
+        item.ConverterTypeId = typeId
 
         Dim streams As New Dictionary(Of Integer, String)
         For i As Integer = 0 To info.m_AudioSteamCnt - 1
