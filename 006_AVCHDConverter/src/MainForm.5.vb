@@ -279,6 +279,8 @@ Partial Public Class MainForm
     ''' state and the file list state.
     ''' </summary>
     Private Sub TView_ControlChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs)
+        ' Not while a merge run swaps the rows for its merge row (and back): the check boxes stay.
+        If Me.ItemsTempConverter IsNot Nothing Then Return
         If Me.TaskView.ItemsList.Count <= 0 Then
             Pic_GettingStart.Visible = True
             Me.deleteAllToolStripMenuItem.Enabled = False
@@ -326,15 +328,15 @@ Partial Public Class MainForm
             Me.Panel_mergeFilesCheck.Visible = True
             Me.Btn_StartConverter.Enabled = True
             Me.Btn_Trim.Enabled = True
-            ClipMenuItem.Enabled = Me.Btn_Trim.Enabled
+            ClipMenuItem.Enabled = True
             trimToolStripMenuItem.Enabled = ClipMenuItem.Enabled
 
             Me.Btn_Split.Enabled = True
-            SplitMenuItem.Enabled = Me.Btn_Split.Enabled
+            SplitMenuItem.Enabled = True
             splitToolStripMenuItem.Enabled = SplitMenuItem.Enabled
 
             Me.Btn_Edit.Enabled = True
-            EditMenuItem.Enabled = Me.Btn_Edit.Enabled
+            EditMenuItem.Enabled = True
             editToolStripMenuItem1.Enabled = EditMenuItem.Enabled
 
 
@@ -351,7 +353,7 @@ Partial Public Class MainForm
                 End If
             Next
             Me.btn_3dEdit.Enabled = isHavevideo3d
-            EditMenuItem_3d.Enabled = Me.btn_3dEdit.Enabled
+            EditMenuItem_3d.Enabled = isHavevideo3d
 
 
             ' Forces a repaint when the first item appears.
