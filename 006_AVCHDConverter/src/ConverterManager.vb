@@ -265,7 +265,7 @@ Public Class ConverterManager
                 Else
                     curOutFileName = curItem.VideoOutName
                 End If
-                outfilePath = curItem.VideoOutFileNameEX
+                outfilePath = If(isSplit, Path.ChangeExtension(curItem.VideoOutFileNameEX, Nothing) & "_" & CStr(num) & Path.GetExtension(curItem.VideoOutFileNameEX), curItem.VideoOutFileNameEX)
                 SetMediaMetaInfo(curItem, outfilePath)
                 num += 1
             Loop While num < splitSps
