@@ -200,7 +200,9 @@ Public Class ConverterManager
                                 item.Btn_Stop.Enabled = True
                                 Exit Try
                             Else
-                                EncoderDLL.SendMessage(item.Handle, 2026, 5, IntPtr.Zero)
+                                ' Set at once (the posted message comes later), so the next pass
+                                ' doesn't pick this row again.
+                                item.Invoke(New Action(Sub() item.ConvertState = ConvertStates.FAILED))
                                 item.Btn_Stop.Enabled = True
                             End If
                         End If
