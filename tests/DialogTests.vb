@@ -181,6 +181,22 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub TagsOfASplitRowGoIntoEachNumberedPart()
+        Dim item As TaskViewItem = Row(Clip("parts.mp4"))
+        Dim parts As String() = {Clip("parts_0.mp4"), Clip("parts_1.mp4")}
+        item.SplitByNumber = 2
+        item.VideoOutFileNameEX = Path.Combine(Dir, "parts.mp4")
+        item.ItemConfigInfo.MetaDatInfo = New MetaData With {.Title = "Both"}
+
+        ConverterManager.EditMediaMetaInfo(item)
+
+        For Each part As String In parts
+            Dim p = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries format_tags=title -of csv=p=0 """ & part & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Assert.Equal("Both", p.StandardOutput.ReadToEnd().Trim())
+        Next
+    End Sub
+
+    <Fact>
     Public Sub MetadataReadsTheFileTagsAndSendsTheEditedOnesUnderTheEngineKeys()
         Dim item As TaskViewItem = Row(Clip("tags.mp4", "-metadata title=Old -metadata artist=Band -metadata track=3/12"))
         ' Where the settings put the cover pictures the engine reads out.
