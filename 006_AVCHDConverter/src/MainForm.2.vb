@@ -188,9 +188,9 @@ Partial Public Class MainForm
         If Me.TaskView.SelectedItem IsNot Nothing Then
             typeId = Me.TaskView.SelectedItem.ConverterTypeId
         End If
-        ' Until a profile has been chosen once, rows take the first one the popup shows.
+        ' Until a profile has been chosen once, rows take the catalogue's first (lowest id).
         If ConverterManager.ConvertProFile.GetProfileInfo(typeId) Is Nothing AndAlso ConverterManager.ConvertProFile.ProfileInfos_Display.Count > 0 Then
-            typeId = ConverterManager.ConvertProFile.ProfileInfos_Display(0).Id
+            typeId = ConverterManager.ConvertProFile.ProfileInfos_Display.Min(Function(p) p.Id)
         End If
         item.ConverterTypeId = typeId
 
