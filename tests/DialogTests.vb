@@ -187,6 +187,8 @@ Public Class DialogTests
         item.SplitByNumber = 2
         item.VideoOutFileNameEX = Path.Combine(Dir, "parts.mp4")
         item.ItemConfigInfo.MetaDatInfo = New MetaData With {.Title = "Both"}
+        ' Rows converted one by one, not merged.
+        AppInfo.SysSetInfo.SysUserSetInfo.IsMergeFiles = False
 
         ConverterManager.EditMediaMetaInfo(item)
 
