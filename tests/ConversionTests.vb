@@ -164,3 +164,140 @@ Public Class EngineTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The conversion queue of the main window, from its Start button to the files in the output
+''' folder, with the real engine.
+''' </summary>
+<Collection("WinForms")>
+Public Class ConverterQueueTests
+
+    Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "convq_" & Guid.NewGuid().ToString("N"))
+    Private Shared ReadOnly NonPublic As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+
+    Private Shared Function Clip(ByVal name As String, ByVal seconds As Integer) As String
+        Directory.CreateDirectory(Dir)
+        Dim f As String = Path.Combine(Dir, name)
+        Process.Start(New ProcessStartInfo("ffmpeg", String.Format("-v error -y -f lavfi -i testsrc=s=320x240:r=25:d={0} -f lavfi -i sine=d={0} -c:v mpeg4 -c:a aac -shortest ""{1}""", seconds, f)) With {.UseShellExecute = False}).WaitForExit()
+        Return f
+    End Function
+
+    Private Shared Function WaitUntil(ByVal done As Func(Of Boolean)) As Boolean
+        Dim limit As Date = Date.Now.AddSeconds(60)
+        While Not done() AndAlso Date.Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return done()
+    End Function
+
+    Private Shared Function Duration(ByVal file As String) As Double
+        Dim p = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries format=duration -of csv=p=0 """ & file & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return Double.Parse(p.StandardOutput.ReadToEnd().Trim(), Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' The main window with a row per file, every row on the MP4 profile, the output going to a
+    ''' fresh folder. The start-up registration dialog and the message boxes are closed as they
+    ''' open; states gets each row's states in order.
+    ''' </summary>
+    Private Shared Function Queue(ByVal files() As String, ByVal states As Dictionary(Of String, List(Of ConvertStates))) As MainForm
+        AppInfo.SysSetInfo.LoadSysSetInfo()
+        AppInfo.SysSetInfo.SysUserSetInfo.Options.UseAutoUpdate = False
+        AppInfo.SysSetInfo.SysUserSetInfo.Options.OutPutPath = Path.Combine(Dir, Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(AppInfo.SysSetInfo.SysUserSetInfo.Options.OutPutPath)
+        WELVALIX.SkinsManager.SkinOption.LoadLanguages(Application.StartupPath & "\lang")
+        WELVALIX.SkinsManager.SkinOption.LoadSkins(Application.StartupPath & "\skins")
+        WELVALIX.SkinsManager.SkinOption.SetInfo("default", "en_us")
+        AppInfo.SysSetInfo.LoadSucess = True
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.OfType(Of Form)().ToList()
+                                        If TypeOf f Is Regist OrElse TypeOf f Is ShowMessage Then f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        ' Only this window listens to the queue (the event is shared by the windows of other tests).
+        GetType(ConverterManager).GetField("ConvertStateChangedEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, Nothing)
+        Dim form As New MainForm()
+        form.Show()
+        WaitUntil(Function() ConverterManager.ConvertProFile.ProfileInfos_Display.Count > 0 AndAlso Not Application.OpenForms.OfType(Of Regist)().Any())
+        GetType(MainForm).GetMethod("AddFiles", NonPublic).Invoke(form, New Object() {files, False})
+        WaitUntil(Function() form.TaskView.ItemsList.Count = files.Length)
+        Dim mp4 As Integer = ConverterManager.ConvertProFile.ProfileInfos_Display.Find(Function(p) p.ExtName = "mp4").Id
+        For Each row As TaskViewItem In form.TaskView.ItemsList
+            row.ConverterTypeId = mp4
+            Dim list As New List(Of ConvertStates)
+            states(row.VideoOutName) = list
+            AddHandler row.ConvertStateChanged, Sub(sender As Object, old As ConvertStates) list.Add(CType(sender, TaskViewItem).ConvertState)
+        Next
+        Return form
+    End Function
+
+    Private Shared Sub Start(ByVal form As MainForm)
+        GetType(MainForm).GetMethod("StartConverterBtn_Click", NonPublic).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+        Assert.True(WaitUntil(Function() Not ConverterManager.IsConverting))
+    End Sub
+
+    <Fact>
+    Public Sub StartConvertsRowAfterRowPastAFailureIntoFreeNames()
+        Dim gone As String = Clip("gone.mp4", 2)
+        Dim states As New Dictionary(Of String, List(Of ConvertStates))
+        Dim form As MainForm = Queue({gone, Clip("b.mp4", 2)}, states)
+        Dim out As String = AppInfo.SysSetInfo.SysUserSetInfo.Options.OutPutPath
+        Try
+            File.Delete(gone)
+            Dim taken As String = Path.Combine(out, "b.mp4")
+            File.WriteAllText(taken, "earlier")
+            Start(form)
+            Assert.Equal("ALLOWCONVERT FAILED DEFAULT", String.Join(" ", states("gone")))
+            Assert.Equal("ALLOWCONVERT CONVERTING SUCCESS DEFAULT", String.Join(" ", states("b")))
+            Assert.Equal("earlier", File.ReadAllText(taken))
+            Assert.InRange(Duration(Path.Combine(out, "b(1).mp4")), 1.9, 2.1)
+            Assert.Equal(2, Directory.GetFiles(out).Length)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARowsStopAbortsItLeavingNoFileAndTheNextRowConverts()
+        Dim states As New Dictionary(Of String, List(Of ConvertStates))
+        Dim form As MainForm = Queue({Clip("long.mp4", 60), Clip("short.mp4", 2)}, states)
+        Dim out As String = AppInfo.SysSetInfo.SysUserSetInfo.Options.OutPutPath
+        Try
+            Dim running As TaskViewItem = form.TaskView.ItemsList(0)
+            AddHandler running.ConvertStateChanged, Sub(sender As Object, old As ConvertStates)
+                                                        If running.ConvertState = ConvertStates.CONVERTING Then
+                                                            GetType(Control).GetMethod("OnClick", NonPublic).Invoke(running.Btn_Stop, New Object() {EventArgs.Empty})
+                                                        End If
+                                                    End Sub
+            Start(form)
+            Assert.Equal("ALLOWCONVERT CONVERTING STOPED DEFAULT", String.Join(" ", states("long")))
+            Assert.Equal("ALLOWCONVERT CONVERTING SUCCESS DEFAULT", String.Join(" ", states("short")))
+            Assert.Equal({Path.Combine(out, "short.mp4")}, Directory.GetFiles(out))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MergeMakesOneFileOfAllRows()
+        Dim states As New Dictionary(Of String, List(Of ConvertStates))
+        Dim form As MainForm = Queue({Clip("m1.mp4", 2), Clip("m2.mp4", 3)}, states)
+        Dim out As String = AppInfo.SysSetInfo.SysUserSetInfo.Options.OutPutPath
+        Dim merge As Object = GetType(MainForm).GetProperty("Chk_MergeFiles", NonPublic).GetValue(form)
+        Try
+            merge.Checked = True
+            Start(form)
+            Assert.InRange(Duration(Path.Combine(out, "Merge Video.mp4")), 4.9, 5.2)
+            Assert.Equal(1, Directory.GetFiles(out).Length)
+            Assert.Equal(2, form.TaskView.ItemsList.Count)
+            Assert.True(merge.Checked)
+        Finally
+            merge.Checked = False
+            form.Dispose()
+        End Try
+    End Sub
+
+End Class
