@@ -191,9 +191,13 @@ Public Class ConverterQueueTests
         Return done()
     End Function
 
+    Private Shared Function Probe(ByVal entries As String, ByVal file As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries " & entries & " -of csv=p=0 """ & file & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return p.StandardOutput.ReadToEnd().Trim()
+    End Function
+
     Private Shared Function Duration(ByVal file As String) As Double
-        Dim p = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries format=duration -of csv=p=0 """ & file & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Return Double.Parse(p.StandardOutput.ReadToEnd().Trim(), Globalization.CultureInfo.InvariantCulture)
+        Return Double.Parse(Probe("format=duration", file), Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>
@@ -247,6 +251,12 @@ Public Class ConverterQueueTests
         Dim out As String = AppInfo.SysSetInfo.SysUserSetInfo.Options.OutPutPath
         Try
             File.Delete(gone)
+            ' Tags set on a row are written into its output after the conversion.
+            Dim row As TaskViewItem = form.TaskView.ItemsList(1)
+            Dim tags As MediaInfoDLL.MetaData = row.ItemConfigInfo.MetaDatInfo
+            tags.Title = "Queue test"
+            row.ItemConfigInfo.MetaDatInfo = tags
+            row.ItemConfigInfo.IsLoadMetaInfo = True
             Dim taken As String = Path.Combine(out, "b.mp4")
             File.WriteAllText(taken, "earlier")
             Start(form)
@@ -254,6 +264,7 @@ Public Class ConverterQueueTests
             Assert.Equal("ALLOWCONVERT CONVERTING SUCCESS DEFAULT", String.Join(" ", states("b")))
             Assert.Equal("earlier", File.ReadAllText(taken))
             Assert.InRange(Duration(Path.Combine(out, "b(1).mp4")), 1.9, 2.1)
+            Assert.Equal("Queue test", Probe("format_tags=title", Path.Combine(out, "b(1).mp4")))
             Assert.Equal(2, Directory.GetFiles(out).Length)
         Finally
             form.Dispose()
@@ -296,6 +307,30 @@ Public Class ConverterQueueTests
             Assert.True(merge.Checked)
         Finally
             merge.Checked = False
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PreviewPlaysToItsEndAndSnapshotsAreNumberedPictures()
+        Dim form As MainForm = Queue({Clip("p.mp4", 2)}, New Dictionary(Of String, List(Of ConvertStates)))
+        Dim pics As String = Path.Combine(Dir, Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(pics)
+        AppInfo.SysSetInfo.SysUserSetInfo.Options.SnapShotDir = pics
+        AppInfo.SysSetInfo.SysUserSetInfo.Options.PicFormat = "png"
+        Try
+            form.TaskView.SelectedItem = form.TaskView.ItemsList(0)
+            GetType(MainForm).GetMethod("StartPlay", NonPublic).Invoke(form, Nothing)
+            Assert.Equal(VideoPlay.PlayerState.IsPlaying, VideoPlay.VideoPlayer.PlayState)
+            VideoPlay.VideoPlayer.ClipPicture()
+            VideoPlay.VideoPlayer.ClipPicture()
+            Assert.True(WaitUntil(Function() VideoPlay.VideoPlayer.PlayState = VideoPlay.PlayerState.Finished))
+            Assert.Equal({"00000.png", "00001.png"}, Directory.GetFiles(pics).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+            Using b As New Bitmap(Path.Combine(pics, "00001.png"))
+                Assert.Equal(320, b.Width)
+            End Using
+        Finally
+            VideoPlay.VideoPlayer.StopPlay()
             form.Dispose()
         End Try
     End Sub
