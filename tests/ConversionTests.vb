@@ -224,6 +224,7 @@ Public Class ConverterQueueTests
         ' Only this window listens to the queue (the event is shared by the windows of other tests).
         GetType(ConverterManager).GetField("ConvertStateChangedEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, Nothing)
         Dim form As New MainForm()
+        AddHandler form.Disposed, Sub() closer.Dispose()
         form.Show()
         WaitUntil(Function() ConverterManager.ConvertProFile.ProfileInfos_Display.Count > 0 AndAlso Not Application.OpenForms.OfType(Of Regist)().Any())
         GetType(MainForm).GetMethod("AddFiles", NonPublic).Invoke(form, New Object() {files, False})
