@@ -14,7 +14,8 @@ Partial Public Class MainForm
     Private Sub ConverterManager_ConvertStateChanged(sender As System.Object, e As System.EventArgs)
         ' The state event can be raised off the UI thread. BeginInvoke re-queues this handler on
         ' the form's thread and returns at once, so the controls are only touched after the
-        ' handler re-runs there.
+        ' handler re-runs there. A run stopped by the program's exit finds the window gone.
+        If Me.IsDisposed Then Exit Sub
         If Me.InvokeRequired Then
             Dim d As New Action(Of Object, EventArgs)(AddressOf ConverterManager_ConvertStateChanged)
             Dim parm() As Object = {sender, e}
