@@ -1,3 +1,4 @@
+' Stand-in for the licence check, whose key can't be had: it refuses every code and the copy stays unregistered.
 Namespace Global.AppInfo
     ''' <summary>
     ''' Licence state. No key exists for this copy: every code is refused and the copy stays
