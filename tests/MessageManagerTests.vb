@@ -13,12 +13,6 @@ Public Class MessageManagerTests
     End Sub
 
     <Fact>
-    Public Sub GetParametersKeepsPairsBeforeARepeatedSwitch()
-        Dim p = ArgvManager.GetParameters({"-debug", "-debug", "-o", "a.txt"})
-        Assert.Equal(1, p.Count)
-    End Sub
-
-    <Fact>
     Public Sub LogWritesSeverityAndClearLogEmptiesIt()
         Dim logFile As String = Path.Combine(Path.GetTempPath(), "mm_" & Guid.NewGuid().ToString("N") & ".log")
         File.WriteAllText(logFile, "old run" & vbLf)

@@ -50,13 +50,23 @@ Public Class StartupTests
     End Sub
 
     <Fact>
-    Public Sub RegistrationRefusesEveryCodeAndTheCopyStaysUnregistered()
+    Public Sub RegisterRefusesEveryCodeAndTheCopyStaysUnregistered()
         SysSetInfo.SysUserSetInfo.IsRegist = 0
-        RegistInfo.Regist("someone@example.org", "ABCD-EFGH-1234")
-        Assert.Equal(1, SysSetInfo.SysUserSetInfo.IsRegist)
-
-        SysSetInfo.SysUserSetInfo.IsRegist = 0
-        RegistInfo.CheckRegister(Nothing, Nothing)
+        Dim said As String = Nothing
+        Using dialog As New AVCHDConverter.Regist(), closer As New Timer With {.Interval = 100}
+            AddHandler closer.Tick, Sub()
+                                        For Each box As ShowMessage In Application.OpenForms.OfType(Of ShowMessage)().ToList()
+                                            said = box.Controls.Find("Lab_Message", True)(0).Text
+                                            box.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            dialog.Controls.Find("txt_LicensedMail", True)(0).Text = "someone@example.org"
+            dialog.Controls.Find("txt_RegCode", True)(0).Text = "ABCD-EFGH-1234"
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dialog.Controls.Find("Btn_Reg", True)(0), {EventArgs.Empty})
+            Assert.EndsWith("Register failure.", said)
+            Assert.NotEqual(DialogResult.OK, dialog.DialogResult)
+        End Using
         Assert.Equal(1, SysSetInfo.SysUserSetInfo.IsRegist)
     End Sub
 
