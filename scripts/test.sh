@@ -8,6 +8,7 @@ bash scripts/build.sh
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.{console.exe,console.exe.config,runner.*.dll} tests/bin/Debug/
 runner=tests/bin/Debug/xunit.console.exe
 set +e
+rm -f tests/bin/TestResults.xml
 MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/lib/libwinpath.so" PATH="$PWD/stubs/bin:$PATH" xvfb-run -a mono "$runner" tests/bin/Debug/AVCHDConverter.Tests.dll \
   -noshadow -parallel none -xml tests/bin/TestResults.xml
 code=$?
