@@ -9,6 +9,7 @@ command -v xvfb-run >/dev/null || need="$need xvfb"
 command -v xauth >/dev/null || need="$need xauth"
 command -v ffmpeg >/dev/null || need="$need ffmpeg"
 command -v gcc >/dev/null || need="$need gcc"
+command -v fc-match >/dev/null || need="$need fontconfig"
 [ -f /usr/include/X11/Xlib.h ] || need="$need libx11-dev"
 if [ -n "$need" ]; then
   apt-get update -qq

@@ -52,8 +52,12 @@
  * ConvertOption: format = ffmpeg muxer (-f), vcodec/acodec = ffmpeg codec names, frame rate =
  * frame_den / frame_num, bit rates below 100000 (video) / 10000 (audio) are kbit/s, else bit/s,
  * m_SplitTime (µs) > 0 writes <name>_0.<ext>, <name>_1.<ext> ..., unregistered != 0 overlays
- * logofile in the middle. MediaItem: start/end, crop, volume (256 = 1.0), audio stream index and
- * the disable flags are applied; effects, rotation, fades and watermarks are not. */
+ * logofile in the middle. MediaItem: start/end, crop, volume (256 = 1.0), audio stream index, the
+ * disable flags and the Edit dialog's settings are applied (see picture() and watermark()): colour
+ * settings and effect (Old film, Emboss, Gray), rotation (counter-clockwise degrees) and flips, the
+ * 3D anaglyph (Red/Blue, Green/Red, Yellow/Blue; depth -20..20 in effect_args_3d[0]), video and audio
+ * fades, the text or picture watermark (box, transparency, its own turn and flips). Text watermarks
+ * take their font file from fontconfig (fc-match). */
 #define _GNU_SOURCE
 #include <errno.h>
 #include <fcntl.h>
@@ -415,7 +419,7 @@ typedef struct {
     intptr_t hmsg;
     char out[PATHLEN];
     char **argv;
-    int argc, cap;
+    int argc, cap, texts; /* texts: text watermark files written for this command */
 } Job;
 
 static pthread_mutex_t g_lock = PTHREAD_MUTEX_INITIALIZER, g_join = PTHREAD_MUTEX_INITIALIZER;
@@ -481,6 +485,166 @@ static void remove_output(Job *j)
     }
 }
 
+/* ---- the Edit dialog's settings as ffmpeg filters ---- */
+#define EFFECT_EMBOSS 0x40A
+#define EFFECT_OLD_FILM 0x40B
+#define EFFECT_GRAY 0x40C
+#define EFFECT_3D_RED_BLUE 0x42F
+#define EFFECT_3D_GREEN_RED 0x430
+#define EFFECT_3D_YELLOW_BLUE 0x431
+#define WATERMARK_IMAGE 1
+#define WATERMARK_TEXT 2
+
+/* Turns counter-clockwise by angle (a multiple of 90), as the dialog's buttons count it. */
+static const char *turn(int angle)
+{
+    switch ((angle % 360 + 360) % 360) {
+    case 90:
+        return "transpose=cclock,";
+    case 180:
+        return "hflip,vflip,";
+    case 270:
+        return "transpose=clock,";
+    }
+    return "";
+}
+static int quarter_turned(int angle) { return (angle % 180 + 180) % 180 == 90; }
+static void text_file(const Job *j, int n, char *o)
+{
+    const char *d = getenv("TMPDIR");
+    snprintf(o, PATHLEN, "%s/encoderdll-%d-%p-%d.txt", d && *d ? d : "/tmp", (int)getpid(), (const void *)j, n);
+}
+static void remove_texts(Job *j)
+{
+    char f[PATHLEN];
+    for (int n = 0; n < j->texts; n++)
+        text_file(j, n, f), unlink(f);
+    j->texts = 0;
+}
+/* The font file fontconfig gives for the watermark's font name and bold/italic style. */
+static void font_file(const TextInfo *t, char *o)
+{
+    char name[200], pat[420], *out = NULL, *p = pat;
+    wfield(t->font_name, 30, name, sizeof name, 0);
+    for (const char *c = *name ? name : "Sans"; *c && p < pat + 380; c++) {
+        if (strchr(":-,\\", *c))
+            *p++ = '\\';
+        *p++ = *c;
+    }
+    snprintf(p, 40, "%s%s", t->style & 1 ? ":weight=bold" : "", t->style & 2 ? ":slant=italic" : "");
+    char *argv[] = {"fc-match", "-f", "%{file}", pat, NULL};
+    o[0] = 0;
+    if (run(argv, &out) == 0 && out && *out && !strchr(out, '\'') && !strchr(out, ':'))
+        snprintf(o, PATHLEN, "%s", out);
+    free(out);
+}
+/* The watermark of item i as an RGBA picture of its box size, ending in [w<i>] (0: none). The
+ * box (water_X/Y/W/H) is in the source frame's pixels; an empty box is the centred quarter of the
+ * crop. A text watermark is drawn in its font (size in those pixels; no size: as large as fits),
+ * colour (0: white) and style; an image one is fitted into the box. Then the watermark's own turn
+ * and flips, and transparency 0..255 (255: invisible; negative: not set, opaque). */
+static int watermark(char **g, Job *j, const MediaItem *it, int i, int in, const char *fps, int cx, int cy, int cw,
+                     int ch, int *ox, int *oy, int *bw, int *bh)
+{
+    const WatermarkInfo *wm = &it->watermark;
+    char text[8192], file[PATHLEN], font[PATHLEN];
+    int w = wm->w, h = wm->h, x = wm->x, y = wm->y;
+    if (wm->type == WATERMARK_IMAGE && in < 0)
+        return 0;
+    if (wm->type == WATERMARK_TEXT) {
+        FILE *f;
+        int n = 0, line = 0, fs = wm->font.size;
+        wfield(wm->text, 2048, text, sizeof text, 0);
+        if (!*text)
+            return 0;
+        if (w <= 1 || h <= 1)
+            w = cw / 4, h = ch / 4, x = cx + (cw - w) / 2, y = cy + (ch - h) / 2;
+        for (const char *c = text; *c; c++) /* the longest line in characters */
+            if (*c == '\n')
+                line = 0;
+            else if ((*c & 0xC0) != 0x80 && ++line > n)
+                n = line;
+        if (fs <= 0)
+            fs = h * 6 / 10 < w * 10 / (6 * (n ? n : 1)) ? h * 6 / 10 : w * 10 / (6 * (n ? n : 1));
+        text_file(j, j->texts, file);
+        if (!(f = fopen(file, "w")))
+            return 0;
+        fputs(text, f);
+        fclose(f);
+        j->texts++;
+        font_file(&wm->font, font);
+        sb(g, "color=c=black@0:s=%dx%d:r=%s,format=rgba,drawtext=%s%s%s:textfile='%s':expansion=none:fontsize=%d:"
+              "fontcolor=0x%06X:x=(w-text_w)/2:y=(h-text_h)/2,",
+           w, h, fps, *font ? "fontfile='" : "font=Sans", font, *font ? "'" : "", file, fs > 1 ? fs : 2,
+           wm->font.color ? wm->font.color & 0xFFFFFF : 0xFFFFFF);
+    } else if (wm->type == WATERMARK_IMAGE) {
+        if (w <= 1 || h <= 1)
+            w = cw / 4, h = ch / 4, x = cx + (cw - w) / 2, y = cy + (ch - h) / 2;
+        sb(g, "[%d:v]format=rgba,scale=%d:%d:force_original_aspect_ratio=decrease,pad=%d:%d:(ow-iw)/2:(oh-ih)/2:color=black@0,",
+           in, w, h, w, h);
+    } else
+        return 0;
+    sb(g, "%s%s%s", turn(wm->rotate), wm->flip_x ? "hflip," : "", wm->flip_y ? "vflip," : "");
+    sb(g, "colorchannelmixer=aa=%.3f[w%d];", wm->transparency < 0 ? 1.0 : 1.0 - (wm->transparency > 255 ? 255 : wm->transparency) / 255.0, i);
+    *ox = x - cx, *oy = y - cy, *bw = w, *bh = h;
+    return 1;
+}
+/* The picture of item i from its video stream to [v<i>]: crop, brightness/contrast/saturation
+ * (-200..200, 0 unchanged; eq ranges -0.5..0.5, 0..2, 0..2), effect, watermark (laid on the cropped
+ * picture, so it turns with it), turn and flips, 3D anaglyph, output size and rate, fades (µs). */
+static void picture(char **g, Job *j, const MediaItem *it, const MediaInfo *mi, int i, int vidx, int wm_in, int W,
+                    int H, const char *fps, int64_t len)
+{
+    char t[32], t2[32];
+    int cx = 0, cy = 0, cw = mi->width, ch = mi->height, ox, oy, bw, bh, e3 = it->effect_3d;
+    if (it->crop_w > 0 && it->crop_h > 0 && it->crop_x >= 0 && it->crop_y >= 0 && it->crop_x + it->crop_w <= mi->width &&
+        it->crop_y + it->crop_h <= mi->height)
+        cx = it->crop_x, cy = it->crop_y, cw = it->crop_w, ch = it->crop_h;
+    sb(g, "[%d:%d]", i, vidx);
+    if (cw != mi->width || ch != mi->height)
+        sb(g, "crop=%d:%d:%d:%d,", cw, ch, cx, cy);
+    if (it->brightness || it->contrast || it->saturation) {
+#define VIEW(v) ((v) < -200 ? -200 : (v) > 200 ? 200 : (v))
+        sb(g, "eq=brightness=%.3f:contrast=%.3f:saturation=%.3f,", VIEW(it->brightness) / 400.0,
+           1 + VIEW(it->contrast) / 200.0, 1 + VIEW(it->saturation) / 200.0);
+#undef VIEW
+    }
+    if (it->effect == EFFECT_GRAY)
+        sb(g, "hue=s=0,");
+    else if (it->effect == EFFECT_EMBOSS)
+        sb(g, "hue=s=0,convolution=0m='-1 -1 0 -1 0 1 0 1 1':0bias=128,");
+    else if (it->effect == EFFECT_OLD_FILM)
+        sb(g, "curves=preset=vintage,noise=alls=16:allf=t+u,");
+    sb(g, "null[p%d];", i);
+    if (watermark(g, j, it, i, wm_in, fps, cx, cy, cw, ch, &ox, &oy, &bw, &bh))
+        sb(g, "[p%d][w%d]overlay=x=%d+(%d-w)/2:y=%d+(%d-h)/2%s,", i, i, ox, bw, oy, bh,
+           it->watermark.type == WATERMARK_TEXT ? ":shortest=1" : "");
+    else
+        sb(g, "[p%d]", i);
+    sb(g, "%s%s%s", turn(it->rotate), it->flip_x ? "hflip," : "", it->flip_y ? "vflip," : "");
+    if (e3 == EFFECT_3D_RED_BLUE || e3 == EFFECT_3D_GREEN_RED || e3 == EFFECT_3D_YELLOW_BLUE) {
+        /* Depth -20..20 parts of 400 of the width: the right view is moved that far left (right
+         * when negative) against the left one, and the two are mixed into the glasses' colours. */
+        int depth = it->effect_args_3d[0] >= -20 && it->effect_args_3d[0] <= 20 ? it->effect_args_3d[0] : 0;
+        int d = depth * (quarter_turned(it->rotate) ? ch : cw) / 400 / 2 * 2, a = d < 0 ? -d : d;
+        sb(g, "split[l%d][r%d];[r%d]", i, i, i);
+        if (d > 0)
+            sb(g, "crop=iw-%d:ih:%d:0,pad=iw+%d:ih:0:0", a, a, a);
+        else if (d < 0)
+            sb(g, "crop=iw-%d:ih:0:0,pad=iw+%d:ih:%d:0", a, a, a);
+        else
+            sb(g, "null");
+        sb(g, "[s%d];[l%d][s%d]hstack,stereo3d=%s,", i, i, i,
+           e3 == EFFECT_3D_RED_BLUE ? "sbsl:arbg" : e3 == EFFECT_3D_GREEN_RED ? "sbsr:argg" : "sbsl:aybg");
+    }
+    sb(g, "scale=%d:%d:force_original_aspect_ratio=decrease,pad=%d:%d:(ow-iw)/2:(oh-ih)/2,setsar=1,fps=%s", W, H, W, H, fps);
+    if (it->video_fade_in > 0)
+        sb(g, ",fade=t=in:st=0:d=%s", secs(t, it->video_fade_in < len ? it->video_fade_in : len));
+    if (it->video_fade_out > 0 && it->video_fade_out < len)
+        sb(g, ",fade=t=out:st=%s:d=%s", secs(t, len - it->video_fade_out), secs(t2, it->video_fade_out));
+    sb(g, "[v%d];", i);
+}
+
 /* Builds the ffmpeg command for items/opt into j; returns 0, or non-zero when an item can't be read. */
 static int prepare(Job *j, const MediaItem *items, int count, const ConvertOption *opt, intptr_t hmsg)
 {
@@ -488,11 +652,12 @@ static int prepare(Job *j, const MediaItem *items, int count, const ConvertOptio
     char *graph = NULL, *cat = NULL;
     int W = 0, H = 0, want_v = 0, want_a = 0, use_logo;
     MediaInfo *mi = calloc(count, sizeof *mi);
-    int *vidx = calloc(count, sizeof *vidx);
+    int *vidx = calloc(count, sizeof *vidx), *wm_in = calloc(count, sizeof *wm_in), next_in;
     int64_t *start = calloc(count, sizeof *start), *len = calloc(count, sizeof *len);
     int rc = 0;
 
     free_args(j);
+    remove_texts(j);
     j->dur = j->cur = 0, j->aborted = j->exiting = 0, j->pid = 0, j->hmsg = hmsg;
     wfield(opt->outfile, 256, j->out, sizeof j->out, 1);
     wfield(opt->format, 64, fmt, sizeof fmt, 0);
@@ -532,6 +697,8 @@ static int prepare(Job *j, const MediaItem *items, int count, const ConvertOptio
             int crop = cw > 0 && ch > 0 && it->crop_x >= 0 && it->crop_y >= 0 &&
                        it->crop_x + cw <= mi[i].width && it->crop_y + ch <= mi[i].height;
             W = crop ? cw : mi[i].width, H = crop ? ch : mi[i].height;
+            if (quarter_turned(it->rotate))
+                cw = W, W = H, H = cw;
             if (mi[i].frame_num > 0 && mi[i].frame_den > 0)
                 snprintf(fps, sizeof fps, "%d/%d", mi[i].frame_num, mi[i].frame_den);
         }
@@ -551,18 +718,20 @@ static int prepare(Job *j, const MediaItem *items, int count, const ConvertOptio
     use_logo = want_v && opt->unregistered && *logo && file_ok(logo);
     if (use_logo)
         add(j, "-i"), add(j, "%s", logo);
+    next_in = count + use_logo;
+    for (int i = 0; i < count; i++) { /* picture watermarks: one more input each */
+        char img[PATHLEN];
+        wm_in[i] = -1;
+        wfield(items[i].watermark.image_path, 260, img, sizeof img, 1);
+        if (want_v && mi[i].has_video && items[i].watermark.type == WATERMARK_IMAGE && file_ok(img))
+            add(j, "-i"), add(j, "%s", img), wm_in[i] = next_in++;
+    }
     for (int i = 0; i < count; i++) {
         const MediaItem *it = &items[i];
         if (want_v) {
-            if (mi[i].has_video) {
-                sb(&graph, "[%d:%d]", i, vidx[i]);
-                if (it->crop_w > 0 && it->crop_h > 0 && it->crop_x >= 0 && it->crop_y >= 0 &&
-                    it->crop_x + it->crop_w <= mi[i].width && it->crop_y + it->crop_h <= mi[i].height &&
-                    (it->crop_w != mi[i].width || it->crop_h != mi[i].height))
-                    sb(&graph, "crop=%d:%d:%d:%d,", it->crop_w, it->crop_h, it->crop_x, it->crop_y);
-                sb(&graph, "scale=%d:%d:force_original_aspect_ratio=decrease,pad=%d:%d:(ow-iw)/2:(oh-ih)/2,setsar=1,fps=%s[v%d];",
-                   W, H, W, H, fps, i);
-            } else
+            if (mi[i].has_video)
+                picture(&graph, j, it, &mi[i], i, vidx[i], wm_in[i], W, H, fps, len[i]);
+            else
                 sb(&graph, "color=c=black:s=%dx%d:r=%s:d=%s,setsar=1[v%d];", W, H, fps, secs(t, len[i]), i);
             sb(&cat, "[v%d]", i);
         }
@@ -575,6 +744,10 @@ static int prepare(Job *j, const MediaItem *items, int count, const ConvertOptio
                 sb(&graph, "[%d:%d]", i, mi[i].audio[k].id);
                 if (it->volume > 0 && it->volume != 256)
                     sb(&graph, "volume=%.3f,", v);
+                if (it->fade_in > 0)
+                    sb(&graph, "afade=t=in:st=0:d=%s,", secs(t, it->fade_in < len[i] ? it->fade_in : len[i]));
+                if (it->fade_out > 0 && it->fade_out < len[i])
+                    sb(&graph, "afade=t=out:st=%s:d=%s,", secs(t, len[i] - it->fade_out), secs(t2, it->fade_out));
                 sb(&graph, count > 1 ? "aresample=48000,aformat=channel_layouts=stereo[a%d];" : "anull[a%d];", i);
             } else
                 sb(&graph, "anullsrc=r=48000:cl=stereo,atrim=duration=%s[a%d];", secs(t, len[i]), i);
@@ -635,7 +808,7 @@ static int prepare(Job *j, const MediaItem *items, int count, const ConvertOptio
         for (int i = 0; i < j->argc; i++)
             fprintf(stderr, "%s%s", j->argv[i], i + 1 < j->argc ? " " : "\n");
 done:
-    free(graph), free(cat), free(mi), free(vidx), free(start), free(len);
+    free(graph), free(cat), free(mi), free(vidx), free(wm_in), free(start), free(len);
     return rc;
 }
 
@@ -651,6 +824,7 @@ static int run_job(Job *j)
     j->pid = pid > 0 ? pid : 0;
     pthread_mutex_unlock(&g_lock);
     if (pid < 0) {
+        remove_texts(j);
         remove_output(j);
         return j->aborted ? -2 : -1;
     }
@@ -683,6 +857,7 @@ static int run_job(Job *j)
     j->exiting = 1;
     pthread_mutex_unlock(&g_lock);
     st = wait_exit(pid);
+    remove_texts(j);
     pthread_mutex_lock(&g_lock);
     j->pid = 0;
     ok = !j->aborted && (st == 0 || (st == -2 && end_seen));
