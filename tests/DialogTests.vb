@@ -129,7 +129,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub EditCropsAndSetsTheVolumeOfTheRowAndCapsFadesToTheClip()
+    Public Sub EditSendsEveryTabsSettingsOfTheRowToTheEngineAndCapsFadesToTheClip()
         Dim item As TaskViewItem = Row(Clip("edit.mp4"))
         Dim dialog As New FrmEditVideo()
         Dim fadeOut As String = Nothing
@@ -138,22 +138,56 @@ Public Class DialogTests
                               CType(Ctl(dialog, "Num_Right"), NumericUpDown).Value = 40
                               CType(Ctl(dialog, "Num_Top"), NumericUpDown).Value = 21
                               CType(Ctl(dialog, "Num_Bottom"), NumericUpDown).Value = 20
+                              Click(dialog, "Btn_TabEffect")
+                              ' The colour tracks run 0..400 for -200..200.
+                              CObj(Ctl(dialog, "Track_EffectBright")).Value = 300
+                              CObj(Ctl(dialog, "Track_EffectContrast")).Value = 100
+                              CObj(Ctl(dialog, "Track_EffectSaturation")).Value = 250
+                              CObj(Ctl(dialog, "Cmb_Effect")).SelectedValue = CInt(Effects.Old_film)
+                              Click(dialog, "Btn_AntiClockwiseVideo")
+                              Click(dialog, "Btn_HorizontalVideo")
+                              Click(dialog, "Btn_Tab3DEffect")
+                              CObj(Ctl(dialog, "Cmb_Effect_3d")).SelectedValue = CInt(Effects_3D.Yellow_Blue)
+                              ' Depth track 0..400 for -20..20.
+                              CObj(Ctl(dialog, "Track_EffectDepth")).Value = 50
+                              Click(dialog, "Btn_TabAudioEffect")
                               CObj(Ctl(dialog, "Track_Volume")).Value = 50
                               ' 8 s in and 8 s out do not fit in 12 s: the fade-out is cut to 4 s.
                               CObj(Ctl(dialog, "Track_VolumeFadeIn")).Value = 800
                               CObj(Ctl(dialog, "Track_VolumeFadeOut")).Value = 800
                               fadeOut = Ctl(dialog, "LabShowFadeOut").Text
+                              Click(dialog, "Btn_TabTransition")
+                              CObj(Ctl(dialog, "Track_TranFadeIn")).Value = 300
+                              CObj(Ctl(dialog, "Track_TranFadeOut")).Value = 200
+                              Click(dialog, "Btn_TabWatermark")
+                              Click(dialog, "rb_TextType")
+                              Ctl(dialog, "Txt_Water").Text = "Mark"
+                              CObj(Ctl(dialog, "Track_Transparency")).Value = 64
+                              Click(dialog, "btn_ClockwiseWatermark")
+                              Click(dialog, "btn_VerticalWatermark")
                               Click(dialog, "Btn_Ok")
                           End Sub)
         Assert.Equal(DialogResult.OK, dialog.ShowDialog(New List(Of TaskViewItem) From {item}, False))
 
         Assert.Equal("4s", fadeOut)
-        Dim m As MediaItem = item.ItemConfigInfo.MediaItemInfo
+        ' What the conversion hands the engine for this row.
+        Dim m As MediaItem = VideoPlay.GetMediaItemInfoByListItem(item)(0)
         Assert.Equal({40, 21, 240}, {m.CropX, m.CropY, m.CropW})
         ' 240 - 21 - 20 = 199 rows is rounded down to an even 198 for the encoder.
         Assert.Equal(198, m.CropH)
+        Assert.Equal({100, -100, 50}, {m.Brightness, m.Contrast, m.Satruation})
+        Assert.Equal(Effects.Old_film, m.EffectID)
+        Assert.Equal(RotateAngles.ROTATE_ANGLE_90, m.RotateAngle)
+        Assert.Equal({True, False}, {m.RotateFlip_X <> 0, m.RotateFlip_Y <> 0})
+        Assert.Equal(Effects_3D.Yellow_Blue, m.EffectID_3d)
+        Assert.Equal(-15, m.PEffectArgs_3D.arg1)
         Assert.Equal(0.5!, m.Volume)
         Assert.Equal({8, 4}, {m.FadeIn_length, m.FadeOut_length})
+        Assert.Equal({3L, 2L}, {m.Video_FadeIn_len, m.Video_FadeOut_len})
+        Dim w As WatermarkInfo = m.WaterMarkInfo
+        Assert.Equal(Water_Type.WATERMARK_TYPE_TEXT, w.watermartType)
+        Assert.Equal("Mark", w.waterText)
+        Assert.Equal({64, 270, 0, 1}, {w.transparency, w.m_RotateAngle, w.m_RotateFlip_X, w.m_RotateFlip_Y})
     End Sub
 
     <Fact>
