@@ -419,7 +419,8 @@ typedef struct {
     intptr_t hmsg;
     char out[PATHLEN];
     char **argv;
-    int argc, cap, texts; /* texts: text watermark files written for this command */
+    int argc, cap, ntexts;
+    char **texts; /* the text watermark files written for this command */
 } Job;
 
 static pthread_mutex_t g_lock = PTHREAD_MUTEX_INITIALIZER, g_join = PTHREAD_MUTEX_INITIALIZER;
@@ -509,17 +510,27 @@ static const char *turn(int angle)
     return "";
 }
 static int quarter_turned(int angle) { return (angle % 180 + 180) % 180 == 90; }
-static void text_file(const Job *j, int n, char *o)
+/* A new file holding text, listed in j; NULL when it can't be written. */
+static const char *text_file(Job *j, const char *text)
 {
     const char *d = getenv("TMPDIR");
-    snprintf(o, PATHLEN, "%s/encoderdll-%d-%p-%d.txt", d && *d ? d : "/tmp", (int)getpid(), (const void *)j, n);
+    char f[PATHLEN];
+    int fd;
+    snprintf(f, sizeof f, "%s/encoderdll-XXXXXX", d && *d ? d : "/tmp");
+    if ((fd = mkstemp(f)) < 0)
+        return NULL;
+    int ok = write(fd, text, strlen(text)) == (ssize_t)strlen(text);
+    close(fd);
+    j->texts = realloc(j->texts, (j->ntexts + 1) * sizeof *j->texts);
+    j->texts[j->ntexts++] = strdup(f);
+    return ok ? j->texts[j->ntexts - 1] : NULL;
 }
 static void remove_texts(Job *j)
 {
-    char f[PATHLEN];
-    for (int n = 0; n < j->texts; n++)
-        text_file(j, n, f), unlink(f);
-    j->texts = 0;
+    for (int n = 0; n < j->ntexts; n++)
+        unlink(j->texts[n]), free(j->texts[n]);
+    free(j->texts);
+    j->texts = NULL, j->ntexts = 0;
 }
 /* The font file fontconfig gives for the watermark's font name and bold/italic style. */
 static void font_file(const TextInfo *t, char *o)
@@ -547,12 +558,12 @@ static int watermark(char **g, Job *j, const MediaItem *it, int i, int in, const
                      int ch, int *ox, int *oy, int *bw, int *bh)
 {
     const WatermarkInfo *wm = &it->watermark;
-    char text[8192], file[PATHLEN], font[PATHLEN];
+    char text[8192], font[PATHLEN];
+    const char *file;
     int w = wm->w, h = wm->h, x = wm->x, y = wm->y;
     if (wm->type == WATERMARK_IMAGE && in < 0)
         return 0;
     if (wm->type == WATERMARK_TEXT) {
-        FILE *f;
         int n = 0, line = 0, fs = wm->font.size;
         wfield(wm->text, 2048, text, sizeof text, 0);
         if (!*text)
@@ -566,12 +577,8 @@ static int watermark(char **g, Job *j, const MediaItem *it, int i, int in, const
                 n = line;
         if (fs <= 0)
             fs = h * 6 / 10 < w * 10 / (6 * (n ? n : 1)) ? h * 6 / 10 : w * 10 / (6 * (n ? n : 1));
-        text_file(j, j->texts, file);
-        if (!(f = fopen(file, "w")))
+        if (!(file = text_file(j, text)))
             return 0;
-        fputs(text, f);
-        fclose(f);
-        j->texts++;
         font_file(&wm->font, font);
         sb(g, "color=c=black@0:s=%dx%d:r=%s,format=rgba,drawtext=%s%s%s:textfile='%s':expansion=none:fontsize=%d:"
               "fontcolor=0x%06X:x=(w-text_w)/2:y=(h-text_h)/2,",
@@ -939,6 +946,7 @@ void *VideoConverter_DestoryObj(void *obj)
 {
     if (obj) {
         free_args(obj);
+        remove_texts(obj);
         free(obj);
     }
     return NULL;
