@@ -162,7 +162,7 @@ Public Class DialogTests
                               Click(dialog, "Btn_TabWatermark")
                               Click(dialog, "rb_TextType")
                               Ctl(dialog, "Txt_Water").Text = "Mark"
-                              CObj(Ctl(dialog, "Track_Transparency")).Value = 64
+                              CObj(Ctl(dialog, "Track_Transparency")).Value = 200
                               Click(dialog, "btn_ClockwiseWatermark")
                               Click(dialog, "btn_VerticalWatermark")
                               Click(dialog, "Btn_Ok")
@@ -187,7 +187,7 @@ Public Class DialogTests
         Dim w As WatermarkInfo = m.WaterMarkInfo
         Assert.Equal(Water_Type.WATERMARK_TYPE_TEXT, w.watermartType)
         Assert.Equal("Mark", w.waterText)
-        Assert.Equal({64, 270, 0, 1}, {w.transparency, w.m_RotateAngle, w.m_RotateFlip_X, w.m_RotateFlip_Y})
+        Assert.Equal({200, 270, 0, 1}, {w.transparency, w.m_RotateAngle, w.m_RotateFlip_X, w.m_RotateFlip_Y})
     End Sub
 
     <Fact>

@@ -155,6 +155,7 @@ Partial Public Class FrmEditVideo
         Track_TranFadeOut.MaxValue = 1000
         Track_TranFadeOut.Value = 0
 
+        Track_Transparency.MaxValue = MaxTransparency
         Track_Transparency.Value = 128
 
         Track_EffectDepth.MaxValue = 400
