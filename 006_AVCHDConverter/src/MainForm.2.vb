@@ -181,6 +181,17 @@ Partial Public Class MainForm
         mediaItem.CropW = info.m_Width
         mediaItem.CropH = info.m_Height
         mediaItem.Volume = 1.0!
+        ' No watermark yet: a centred quarter box, the default transparency and white Arial 72 text,
+        ' and no 3D depth, as 003's MediaItem factory gives a new item.
+        Dim water As MediaInfoDLL.WatermarkInfo = mediaItem.WaterMarkInfo
+        water.water_W = CInt(info.m_Width / 4)
+        water.water_H = CInt(info.m_Height / 4)
+        water.water_X = CInt((info.m_Width - water.water_W) / 2)
+        water.water_Y = CInt((info.m_Height - water.water_H) / 2)
+        water.transparency = MediaInfoDLL.DefaultTransparency
+        water.fontInfo = New MediaInfoDLL.TextInfo With {.fontName = "Arial", .fontSize = 72, .fontColor = Color.White.ToArgb}
+        mediaItem.WaterMarkInfo = water
+        mediaItem.PEffectArgs_3D = New MediaInfoDLL.EffectsArgs With {.arg1 = MediaInfoDLL.NoneValue}
         item.ItemConfigInfo.MediaItemInfo = mediaItem
         item.IsShowMetaBtn = Me.TaskView.isShowMetaBtn
         item.VideoOutName = Path.GetFileNameWithoutExtension(fileName)
