@@ -119,7 +119,8 @@ Partial Class ProfileBox
         '
         Me.btn_custom.BackColor = System.Drawing.Color.Transparent
         Me.btn_custom.Caption = "Customize"
-        Me.btn_custom.LabHint = False
+        Me.btn_custom.LabHint = True
+        Me.btn_custom.ShowCaption = True
         Me.btn_custom.Location = New System.Drawing.Point(1, 254)
         Me.btn_custom.MouDisabled = Nothing
         Me.btn_custom.MouDisabledB = Nothing

@@ -17,6 +17,11 @@ Public Class ProfileToolStrip
         _controlHost.Margin = Padding.Empty
         ' Padding is zero, so a 200x100 control gives a 200x100 drop-down.
         Me.Size = New System.Drawing.Size(con.Size.Width + Padding.Horizontal, con.Size.Height + Padding.Vertical)
+        ' The skin and the layout size the control after this. Under Mono the host keeps its size and
+        ' centres the resized control in it, so the host takes each new size and holds the control at
+        ' its top left (the drop-down takes the host's size).
+        _controlHost.ControlAlign = ContentAlignment.TopLeft
+        AddHandler con.Resize, Sub() _controlHost.Size = con.Size
 
         Items.Add(_controlHost)
     End Sub
