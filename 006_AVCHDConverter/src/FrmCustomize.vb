@@ -33,6 +33,13 @@ Partial Public Class FrmCustomize
         End If
     End Sub
     ''' <summary>
+    ''' Windows shows a node's Checked as its state image (0 unchecked, 1 checked); Mono draws the
+    ''' state image from StateImageIndex alone, so a change of Checked sets it.
+    ''' </summary>
+    Private Sub treeView1_AfterCheck(sender As Object, e As TreeViewEventArgs) Handles treeView1.AfterCheck
+        e.Node.StateImageIndex = If(e.Node.Checked, 1, 0)
+    End Sub
+    ''' <summary>
     ''' Only direct children and the immediate parent are updated; grandchildren and higher
     ''' ancestors keep their state.
     ''' </summary>
