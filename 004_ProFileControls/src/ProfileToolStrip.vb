@@ -24,6 +24,9 @@ Public Class ProfileToolStrip
         AddHandler con.Resize, Sub() _controlHost.Size = con.Size
 
         Items.Add(_controlHost)
+        ' Disposed (with the host and the box) while the windows still are: else the host's
+        ' finalizer disposes the box after the display has gone and Mono ends on an exception.
+        AddHandler Application.ApplicationExit, Sub() Dispose()
     End Sub
 #End Region
 
