@@ -17,5 +17,6 @@ fi
 if [ -f stubs/Makefile ]; then make -s -C stubs; fi
 dotnet build AVCHDConverter.sln -nologo -v q -clp:ErrorsOnly
 for out in 006_AVCHDConverter/src/bin/Debug tests/bin/Debug; do
-  if [ -d "$out" ] && [ -d stubs/lib ]; then cp stubs/lib/*.so "$out"/; fi
+  # -u: a running copy of the program keeps its libraries (rewriting one it has loaded crashes it).
+  if [ -d "$out" ] && [ -d stubs/lib ]; then cp -u stubs/lib/*.so "$out"/; fi
 done

@@ -8,4 +8,8 @@ exe=006_AVCHDConverter/src/bin/Debug/AVCHDConverter.exe
 if [ ! -f "$exe" ]; then echo "006_AVCHDConverter is not built yet (see README)"; exit 1; fi
 export MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/lib/libwinpath.so" PATH="$PWD/stubs/bin:$PATH"
 cd "$(dirname "$exe")"
-if [ -n "$DISPLAY" ]; then exec mono AVCHDConverter.exe "$@"; else exec xvfb-run -a mono AVCHDConverter.exe "$@"; fi
+# Mono names every other Mono program after the runtime's file, so the program's check for a copy
+# already running (Program.vb CheckRuning) only meets one started from a runtime copy named after it.
+# A symlink doesn't do (/proc resolves it); -u leaves a copy that is running alone.
+cp -u "$(readlink -f "$(command -v mono)")" AVCHDConverter
+if [ -n "$DISPLAY" ]; then exec ./AVCHDConverter AVCHDConverter.exe "$@"; else exec xvfb-run -a ./AVCHDConverter AVCHDConverter.exe "$@"; fi
