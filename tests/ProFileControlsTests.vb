@@ -93,6 +93,15 @@ Public Class ProFileControlsTests
     End Sub
 
     <Fact>
+    Public Sub ThePopupShowsTheWholeBoxAsTheSkinSizesIt()
+        Dim pm = LoadCatalogue()
+        pm.Show(New Point(10, 10), 101)
+        Dim box As ProfileBox = PickerOf(pm)
+        Assert.Equal(450, box.Width)
+        Assert.Equal(New Rectangle(Point.Empty, box.Parent.ClientSize), box.Bounds)
+    End Sub
+
+    <Fact>
     Public Sub ChoosingAProfileInThePopupRaisesTheEventWithItsInfo()
         Dim pm = LoadCatalogue()
         Dim chosen As ProfileInfo = Nothing

@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' The main window's queue: files added through the engine become rows, the rest are named in one
 ''' message; in TaskView the rows' own buttons move and delete rows, and a delete passes the
-''' selection on.
+''' selection on. The profile popup's Customize hides profiles from the popup.
 ''' </summary>
 <Collection("WinForms")>
 Public Class QueueTests
@@ -107,6 +107,36 @@ Public Class QueueTests
 
                          Assert.Equal({"three"}, form.TaskView.ItemsList.ConvertAll(Function(r) r.VideoOutName))
                          Assert.Empty(messages)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CustomizeHidesAProfileFromThePopup()
+        WithMainForm(Sub(form, messages)
+                         Dim pm As ProFileControls.ProfileManager = ConverterManager.ConvertProFile
+                         Dim box = CType(GetType(ProFileControls.ProfileManager).GetField("_profileBox", Flags).GetValue(pm), ProFileControls.ProfileBox)
+                         ' Recent profiles stay shown whatever is unchecked; none here.
+                         AppInfo.SysSetInfo.SysUserSetInfo.RecentList.Clear()
+                         Dim kept As ProFileControls.ProfileInfo = pm.GetProfileInfos(1)(0)
+                         Dim hidden As ProFileControls.ProfileInfo = pm.GetProfileInfos(1)(1)
+                         Dim user As New Timer With {.Interval = 200}
+                         AddHandler user.Tick, Sub()
+                                                   Dim dialog = Application.OpenForms.OfType(Of FrmCustomize)().FirstOrDefault(Function(f) f.Visible)
+                                                   If dialog Is Nothing Then Return
+                                                   user.Stop()
+                                                   ' The group opened, a click on the profile's check box left of its name, then Ok.
+                                                   Dim node As TreeNode = dialog.treeView1.Nodes(hidden.GroupID.ToString()).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Tag Is hidden)
+                                                   node.Parent.Expand()
+                                                   GetType(TreeView).GetMethod("OnNodeMouseClick", Flags).Invoke(dialog.treeView1, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, node.Bounds.X - 30, node.Bounds.Y + 5)})
+                                                   GetType(Control).GetMethod("OnClick", Flags).Invoke(dialog.Controls.Find("Btn_Ok", True)(0), {EventArgs.Empty})
+                                               End Sub
+                         user.Start()
+                         GetType(Control).GetMethod("OnClick", Flags).Invoke(box.Controls("btn_custom"), {EventArgs.Empty})
+
+                         pm.Show(New Point(10, 10), kept.Id)
+                         Dim shown = box.Controls("pan_sub").Controls.OfType(Of ProFileControls.ProfileBoxItem)().Select(Function(i) i.ID).ToList()
+                         Assert.Contains(kept.Id, shown)
+                         Assert.DoesNotContain(hidden.Id, shown)
                      End Sub)
     End Sub
 
