@@ -120,7 +120,6 @@ Partial Class ProfileBox
         Me.btn_custom.BackColor = System.Drawing.Color.Transparent
         Me.btn_custom.Caption = "Customize"
         Me.btn_custom.LabHint = True
-        Me.btn_custom.ShowCaption = True
         Me.btn_custom.Location = New System.Drawing.Point(1, 254)
         Me.btn_custom.MouDisabled = Nothing
         Me.btn_custom.MouDisabledB = Nothing
@@ -132,6 +131,7 @@ Partial Class ProfileBox
         Me.btn_custom.MouNormalB = Nothing
         Me.btn_custom.Name = "btn_custom"
         Me.btn_custom.SetTip = Nothing
+        Me.btn_custom.ShowCaption = True
         Me.btn_custom.Size = New System.Drawing.Size(87, 14)
         Me.btn_custom.TabIndex = 7
         '
