@@ -4,8 +4,9 @@
  * SendMessage/PostMessage post the message for real: Mono's message loop takes an X ClientMessage
  * of type "_SWF_PostMessageAtom" (format 32, data.l = hwnd, msg, wParam, lParam) sent to the
  * control's window (Control.Handle is its X window id) as a posted window message. Delivery is
- * asynchronous (SendMessage returns 0, not the control's answer); wParam/lParam travel as 32-bit
- * values. GetKeyState answers the left mouse button from XQueryPointer. The rest are stand-ins. */
+ * asynchronous (SendMessage returns 0, not the control's answer; a sent WM_LBUTTONDOWN is followed
+ * by its WM_LBUTTONUP); wParam/lParam travel as 32-bit values. GetKeyState answers the left mouse
+ * button from XQueryPointer. The rest are stand-ins. */
 #include <X11/Xlib.h>
 #include <pthread.h>
 #include <stdint.h>
@@ -54,9 +55,14 @@ int PostMessage(intptr_t hwnd, unsigned int msg, intptr_t wParam, intptr_t lPara
     return ok;
 }
 
+/* A sent WM_LBUTTONDOWN makes Mono's Control take the mouse capture, which on Windows the button's
+ * release then ends at that window. Posted, it arrives after the release has gone to the window
+ * clicked, so the matching WM_LBUTTONUP follows it and the window lets the mouse go. */
 intptr_t SendMessage(intptr_t hwnd, unsigned int msg, intptr_t wParam, intptr_t lParam)
 {
     PostMessage(hwnd, msg, wParam, lParam);
+    if (msg == 0x0201)
+        PostMessage(hwnd, 0x0202, 0, lParam);
     return 0;
 }
 
