@@ -492,8 +492,6 @@ Partial Public Class MainForm
         '
         Me.Chk_ApplyToAll.AutoSize = True
         Me.Chk_ApplyToAll.BackColor = System.Drawing.Color.Transparent
-        Me.Chk_ApplyToAll.Checked = True
-        Me.Chk_ApplyToAll.CheckState = System.Windows.Forms.CheckState.Checked
         Me.Chk_ApplyToAll.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Chk_ApplyToAll.Location = New System.Drawing.Point(352, 413)
         Me.Chk_ApplyToAll.Name = "Chk_ApplyToAll"

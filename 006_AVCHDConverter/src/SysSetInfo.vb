@@ -17,7 +17,8 @@ Namespace Global.AppInfo
         Public Class UserSetInfo
             ''' <summary>0 registered, 1 unregistered, -1 broken. Only RegistInfo sets it; never saved.</summary>
             <XmlIgnore()> Public IsRegist As Integer = 1
-            Public IsApplyToAll As Boolean
+            ''' <summary>Ticked on the first start. The box is made unticked, so only this value ticks it in MainForm_Load.</summary>
+            Public IsApplyToAll As Boolean = True
             Public IsMergeFiles As Boolean
             Public IsShowMessageNext As Boolean = True
             Public VideTypeId As Integer
