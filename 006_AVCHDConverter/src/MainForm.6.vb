@@ -428,7 +428,7 @@ Partial Public Class MainForm
 
     Private Sub SelPahtBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Browse.Click
         If Not txt_OutputFilePath.Text = "" Then
-            SelectPathDialog.SelectedPath = txt_OutputFilePath.Text
+            SelectPathDialog.SelectedPath = AppInfo.SysSetInfo.SysUserSetInfo.Options.OutPutPath
         End If
 
         SelectPathDialog.Description = "Select Output Folder"
