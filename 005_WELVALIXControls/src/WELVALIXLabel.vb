@@ -91,14 +91,12 @@ Partial Public Class WELVALIXLabel
 
     Private Sub UpSize()
         If Not Disposing AndAlso Not IsDisposed Then
-            ' CreateGraphics needs a window handle, so measuring works before the control is
-            ' shown.
-            If Not IsHandleCreated Then
-                CreateHandle()
-            End If
+            ' Before the handle exists the text is measured on the screen, so measuring works before
+            ' the control is shown. A handle made here, before the label has its parent, would stay
+            ' parked under Mono, which gives a hidden child's window its parent only when it is made.
             If Not String.IsNullOrEmpty(Text) Then
                 _isInitSize = True
-                Dim g As Graphics = CreateGraphics()
+                Dim g As Graphics = If(IsHandleCreated, CreateGraphics(), Graphics.FromHwnd(IntPtr.Zero))
                 Dim f As SizeF = g.MeasureString(Text, Font)
                 g.Dispose()
                 ' Example: text measuring 40.3 wide with padding 3 on each side gives 41 + 3 + 3 +
