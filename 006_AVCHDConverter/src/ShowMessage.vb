@@ -117,6 +117,11 @@ Public Class ShowMessage
     ''' <summary>设置消息图片输出文字</summary>
     Public WriteOnly Property MessageBody() As String
         Set(ByVal msgText As String)
+            ' The label takes the size of its text wrapped within the dialog (as far from the right
+            ' edge as from the left) and lies above the pictures, so no part of the text is cut off.
+            Me.Lab_Message.AutoSize = False
+            Me.Lab_Message.Size = TextRenderer.MeasureText(msgText, Me.Lab_Message.Font, New Size(Me.Width - 2 * Me.Lab_Message.Left, 0), TextFormatFlags.WordBreak)
+            Me.Lab_Message.BringToFront()
             Me.Lab_Message.Text = msgText
         End Set
     End Property
