@@ -110,6 +110,25 @@ Public Class QueueTests
                      End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TheWindowStartsAsAnEmptyQueueWithTheSavedApplyToAll()
+        AppInfo.SysSetInfo.LoadSysSetInfo()
+        AppInfo.SysSetInfo.SysUserSetInfo.IsApplyToAll = False
+        AppInfo.SysSetInfo.SaveSteup()
+        Try
+            WithMainForm(Sub(form, messages)
+                             Assert.False(CType(form.Controls.Find("Chk_ApplyToAll", True)(0), CheckBox).Checked)
+                             Assert.False(AppInfo.SysSetInfo.SysUserSetInfo.IsApplyToAll)
+                             For Each name As String In {"Btn_StartConverter", "Btn_Trim", "Btn_Edit", "btn_3dEdit", "Btn_ConverterType", "Btn_Option"}
+                                 Assert.False(form.Controls.Find(name, True)(0).Enabled, name)
+                             Next
+                         End Sub)
+        Finally
+            AppInfo.SysSetInfo.SysUserSetInfo.IsApplyToAll = True
+            AppInfo.SysSetInfo.SaveSteup()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A shown TaskView (rows count as shown only inside a shown window) with named rows.
     ''' </summary>
