@@ -1,13 +1,15 @@
 /* libuser32.so: small replacement for the Windows user32.dll functions the program imports
  * (SendMessage, PostMessage, GetKeyState, SetWindowPos, ReleaseCapture, GetWindowDC, ReleaseDC,
  * SetWindowsHookEx, CallNextHookEx, UnhookWindowsHookEx, FindWindow), for Mono's X11 WinForms.
- * SendMessage/PostMessage post the message for real: Mono's message loop takes an X ClientMessage
- * of type "_SWF_PostMessageAtom" (format 32, data.l = hwnd, msg, wParam, lParam) sent to the
- * control's window (Control.Handle is its X window id) as a posted window message. Delivery is
- * asynchronous (SendMessage returns 0, not the control's answer; a sent WM_LBUTTONDOWN is followed
- * by its WM_LBUTTONUP); wParam/lParam travel as 32-bit values. GetKeyState answers the left mouse
- * button from XQueryPointer. The rest are stand-ins. */
+ * PostMessage posts the message for real: Mono's message loop takes an X ClientMessage of type
+ * "_SWF_PostMessageAtom" (format 32, data.l = hwnd, msg, wParam, lParam) sent to the control's
+ * window (Control.Handle is its X window id) as a posted window message; wParam/lParam travel as
+ * 32-bit values. SendMessage, on the window's own thread, hands the message to Mono's own
+ * XplatUI.SendMessage (through Mono's embedding API), which, as on Windows, runs the window
+ * procedure at once and returns its answer; from another thread it posts. GetKeyState
+ * answers the left mouse button from XQueryPointer. The rest are stand-ins. */
 #include <X11/Xlib.h>
+#include <dlfcn.h>
 #include <pthread.h>
 #include <stdint.h>
 
@@ -55,14 +57,34 @@ int PostMessage(intptr_t hwnd, unsigned int msg, intptr_t wParam, intptr_t lPara
     return ok;
 }
 
-/* A sent WM_LBUTTONDOWN makes Mono's Control take the mouse capture, which on Windows the button's
- * release then ends at that window. Posted, it arrives after the release has gone to the window
- * clicked, so the matching WM_LBUTTONUP follows it and the window lets the mouse go. */
+typedef void *(*mono_fn)();
+
+/* On the window's own thread the message goes to Mono's XplatUI.SendMessage, which runs the window
+ * procedure at once, as Windows does. (Posted, a WM_LBUTTONDOWN would arrive after the button's
+ * release had gone elsewhere, and Mono's Control would keep the mouse until the next press.)
+ * From another thread, or without WinForms, it is posted. */
 intptr_t SendMessage(intptr_t hwnd, unsigned int msg, intptr_t wParam, intptr_t lParam)
 {
+    mono_fn image_loaded = (mono_fn)dlsym(RTLD_DEFAULT, "mono_image_loaded");
+    mono_fn class_from_name = (mono_fn)dlsym(RTLD_DEFAULT, "mono_class_from_name");
+    mono_fn method = (mono_fn)dlsym(RTLD_DEFAULT, "mono_class_get_method_from_name");
+    mono_fn invoke = (mono_fn)dlsym(RTLD_DEFAULT, "mono_runtime_invoke");
+    mono_fn unbox = (mono_fn)dlsym(RTLD_DEFAULT, "mono_object_unbox");
+    void *image = image_loaded && invoke && unbox ? image_loaded("System.Windows.Forms") : 0;
+    void *control = image ? class_from_name(image, "System.Windows.Forms", "Control") : 0;
+    void *xplatui = image ? class_from_name(image, "System.Windows.Forms", "XplatUI") : 0;
+    if (control && xplatui) {
+        void *exc = 0, *args[] = {&hwnd};
+        void *ctl = invoke(method(control, "FromHandle", 1), 0, args, &exc);
+        void *other = ctl && !exc ? invoke(method(control, "get_InvokeRequired", 0), ctl, 0, &exc) : 0;
+        if (other && !exc && !*(char *)unbox(other)) {
+            int32_t m = (int32_t)msg; /* the Msg enum */
+            void *send_args[] = {&hwnd, &m, &wParam, &lParam};
+            void *result = invoke(method(xplatui, "SendMessage", 4), 0, send_args, &exc);
+            return result && !exc ? *(intptr_t *)unbox(result) : 0;
+        }
+    }
     PostMessage(hwnd, msg, wParam, lParam);
-    if (msg == 0x0201)
-        PostMessage(hwnd, 0x0202, 0, lParam);
     return 0;
 }
 
