@@ -985,7 +985,9 @@ static struct {
     char (*files)[PATHLEN];
     int64_t *start, *len;
     int watcher;
+    pthread_t th;
 } rc;
+static volatile int g_unloading;
 
 static int64_t now_us(void)
 {
@@ -1000,7 +1002,7 @@ static int64_t clock_pos(void) /* under g_lock */
 }
 static void *watcher(void *arg)
 {
-    for (;;) {
+    while (!g_unloading) {
         intptr_t h = 0;
         pthread_mutex_lock(&g_lock);
         if (rc.active && rc.playing && clock_pos() >= rc.dur) {
@@ -1021,7 +1023,6 @@ int VideoConverter_Render(const MediaItem *items, void *hParent, int w, int h, i
     int64_t total = 0;
     char (*files)[PATHLEN];
     int64_t *start, *len;
-    pthread_t th;
     if (count <= 0)
         return 1002;
     if (!items)
@@ -1044,10 +1045,8 @@ int VideoConverter_Render(const MediaItem *items, void *hParent, int w, int h, i
     rc.files = files, rc.start = start, rc.len = len, rc.count = count;
     rc.dur = total, rc.base = 0, rc.t0 = now_us(), rc.active = rc.playing = 1;
     g_mode = MODE_RENDER;
-    if (!rc.watcher && !pthread_create(&th, NULL, watcher, NULL)) {
-        pthread_detach(th);
+    if (!rc.watcher && !pthread_create(&rc.th, NULL, watcher, NULL))
         rc.watcher = 1;
-    }
     pthread_mutex_unlock(&g_lock);
     return 0;
 }
@@ -1149,6 +1148,15 @@ int VideoConverter_Destory(void)
     abort_job(&g_conv);
     join_conv();
     return 0;
+}
+/* When the runtime unloads the library at exit, its threads end first: a thread left running in
+ * unmapped code would crash the process. */
+__attribute__((destructor)) static void unload(void)
+{
+    g_unloading = 1;
+    if (rc.watcher)
+        pthread_join(rc.th, NULL);
+    VideoConverter_Destory();
 }
 
 /* ---- metadata ---- */
