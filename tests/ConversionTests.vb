@@ -61,7 +61,12 @@ Public Class ConverterQueueTests
         ' Only this window listens to the queue (the event is shared by the windows of other tests).
         GetType(ConverterManager).GetField("ConvertStateChangedEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, Nothing)
         Dim form As New MainForm()
-        AddHandler form.Disposed, Sub() closer.Dispose()
+        ' The profile popup goes with the window, as the program's exit disposes it (else its finalizer
+        ' disposes it after the windows and Mono ends on an exception).
+        AddHandler form.Disposed, Sub()
+                                      closer.Dispose()
+                                      CType(GetType(ProFileControls.ProfileManager).GetField("_profileTool", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ConverterManager.ConvertProFile), IDisposable).Dispose()
+                                  End Sub
         form.Show()
         WaitUntil(Function() ConverterManager.ConvertProFile.ProfileInfos_Display.Count > 0 AndAlso Not Application.OpenForms.OfType(Of Regist)().Any())
         GetType(MainForm).GetMethod("AddFiles", NonPublic).Invoke(form, New Object() {files, False})

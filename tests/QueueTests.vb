@@ -70,6 +70,7 @@ Public Class QueueTests
         Finally
             closer.Stop()
             form.Dispose()
+            CType(GetType(ProFileControls.ProfileManager).GetField("_profileTool", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(ConverterManager.ConvertProFile), IDisposable).Dispose()
         End Try
     End Sub
 
