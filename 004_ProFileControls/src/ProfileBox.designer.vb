@@ -35,7 +35,7 @@ Partial Class ProfileBox
         'btn_down
         '
         Me.btn_down.Caption = ""
-        Me.btn_down.LabHint = False
+        Me.btn_down.LabHint = True
         Me.btn_down.Location = New System.Drawing.Point(94, 254)
         Me.btn_down.MouDisabled = Nothing
         Me.btn_down.MouDisabledB = Nothing
@@ -53,7 +53,7 @@ Partial Class ProfileBox
         'btn_search
         '
         Me.btn_search.Caption = ""
-        Me.btn_search.LabHint = False
+        Me.btn_search.LabHint = True
         Me.btn_search.Location = New System.Drawing.Point(144, 22)
         Me.btn_search.MouDisabled = Nothing
         Me.btn_search.MouDisabledB = Nothing
@@ -71,7 +71,7 @@ Partial Class ProfileBox
         'btn_up
         '
         Me.btn_up.Caption = ""
-        Me.btn_up.LabHint = False
+        Me.btn_up.LabHint = True
         Me.btn_up.Location = New System.Drawing.Point(127, 254)
         Me.btn_up.MouDisabled = Nothing
         Me.btn_up.MouDisabledB = Nothing
