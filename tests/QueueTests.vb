@@ -90,6 +90,8 @@ Public Class QueueTests
                          Assert.Equal({"one", "two"}, rows.ConvertAll(Function(r) r.VideoOutName))
                          Assert.Equal({2L, 2L}, rows.ConvertAll(Function(r) CLng(Math.Round(r.GetTotalTime() / 1000000.0))))
                          Assert.All(rows, Sub(r) Assert.True(File.Exists(r.ThumbnailImagePath)))
+                         ' No watermark yet, with a font the Edit dialog's Font button can open.
+                         Assert.All(rows, Sub(r) Assert.Equal("Arial", New Font(r.ItemConfigInfo.MediaItemInfo.WaterMarkInfo.fontInfo.fontName, r.ItemConfigInfo.MediaItemInfo.WaterMarkInfo.fontInfo.fontSize).OriginalFontName))
                          Assert.Same(rows(0), form.TaskView.SelectedItem)
                          Assert.True(rows(1).Top >= rows(0).Bottom)
                          Assert.Equal({"File add fail:" & vbCrLf & text & vbCrLf & empty}, messages)
