@@ -106,7 +106,7 @@ Friend Class FormStyleFunc
                 Dim a = DirectCast(control, WELVALIX.Controls.ImageButton)
                 a.SetTip = cap
             End If
-        ElseIf TypeOf control Is Label OrElse TypeOf control Is CheckBox Then
+        ElseIf TypeOf control Is Label OrElse TypeOf control Is CheckBox OrElse TypeOf control Is WELVALIX.Controls.ImageButtonS Then
             capStr = langList.GetValue(ItemKey + "Caption")
             If Not String.IsNullOrEmpty(capStr) Then
                 control.Text = capStr
