@@ -73,8 +73,10 @@ Public Class StartupTests
     <Fact>
     Public Sub DialogTakesItsTextsFromTheLanguageFile()
         Using dialog As New AVCHDConverter.Regist()
-            ' Regist.Lab_Title.Caption is in lang\en_us.lan; Lab_LicenseName has no entry.
+            ' Regist.Lab_Title.Caption and Btn_FreeTrail.Caption are in lang\en_us.lan; Lab_LicenseName
+            ' has no entry.
             Assert.Equal("Register", dialog.Controls.Find("Lab_Title", True)(0).Text)
+            Assert.Equal("Free Trial", dialog.Controls.Find("Btn_FreeTrail", True)(0).Text)
             Assert.Equal("License name:", dialog.Controls.Find("Lab_LicenseName", True)(0).Text)
         End Using
     End Sub
