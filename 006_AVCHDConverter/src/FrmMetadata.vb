@@ -767,10 +767,12 @@ Public Partial Class FrmMetadata
 
         Me.Btn_OK.Parent = Me.pic_main
         Me.Btn_Cancel.Parent = Me.pic_main
+        ' Before the panels, so Reset stays above Pan_Audio, which the font scaling under Mono
+        ' stretches down over the buttons' row.
+        Me.Btn_Reset.Parent = Me.pic_main
         Me.Pan_Video.Parent = Me.pic_main
         Me.Pan_Audio.Parent = Me.pic_main
         Me.ImgPList.Parent = Me.pic_main
-        Me.Btn_Reset.Parent = Me.pic_main
         Me.Pic_Temp.Parent = Me.pic_main
         Me.Btn_Delete.Parent = Me.pic_main
         'Block Autio Info
