@@ -1116,6 +1116,7 @@ Partial Class FrmEditVideo
         '
         'LabTransparency
         '
+        Me.LabTransparency.AutoSize = True
         Me.LabTransparency.Location = New System.Drawing.Point(395, 25)
         Me.LabTransparency.Name = "LabTransparency"
         Me.LabTransparency.Size = New System.Drawing.Size(57, 13)
@@ -1819,6 +1820,7 @@ Partial Class FrmEditVideo
         '
         'LabPlayerTime
         '
+        Me.LabPlayerTime.AutoSize = True
         Me.LabPlayerTime.Location = New System.Drawing.Point(464, 9)
         Me.LabPlayerTime.Name = "LabPlayerTime"
         Me.LabPlayerTime.Size = New System.Drawing.Size(41, 13)
