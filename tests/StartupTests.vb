@@ -79,6 +79,10 @@ Public Class StartupTests
             Assert.Equal("Free Trial", dialog.Controls.Find("Btn_FreeTrail", True)(0).Text)
             Assert.Equal("License name:", dialog.Controls.Find("Lab_LicenseName", True)(0).Text)
         End Using
+        ' The preview list's arrow is reached inside its user control.
+        Using trim As New AVCHDConverter.FrmTrim()
+            Assert.Equal("<", CType(trim.Controls.Find("Btn_Left", True)(0), WELVALIX.Controls.ImageButton).Caption)
+        End Using
     End Sub
 
     <Fact>

@@ -50,7 +50,8 @@ Friend Class FormStyleFunc
         sender.Region = New Region(gPath)
     End Sub
     ''' <summary>
-    ''' Only Panels are searched recursively; controls inside other containers are not translated.
+    ''' Panels are searched recursively; other controls are translated and then searched too, so the
+    ''' children of user controls (the preview list's arrows) are reached.
     ''' </summary>
     Private Shared Sub ChangControl(ByVal SelFrm As Form, ByVal control As System.Windows.Forms.Control, ByVal langList As CommonLibrary.StringList)
         For i As Integer = 0 To control.Controls.Count - 1
@@ -58,6 +59,7 @@ Friend Class FormStyleFunc
                 ChangControl(SelFrm, control.Controls(i), langList)
             Else
                 FillLangInfo(SelFrm, control.Controls(i), langList)
+                ChangControl(SelFrm, control.Controls(i), langList)
 
             End If
         Next
@@ -73,6 +75,7 @@ Friend Class FormStyleFunc
                 ChangControl(SelFrm, SelFrm.Controls(i), list)
             Else
                 FillLangInfo(SelFrm, SelFrm.Controls(i), list)
+                ChangControl(SelFrm, SelFrm.Controls(i), list)
             End If
         Next
 

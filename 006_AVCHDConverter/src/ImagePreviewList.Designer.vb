@@ -116,7 +116,7 @@ Partial Class ImagePreviewList
         Me.Btn_Left.Selected = False
         Me.Btn_Left.SelectedImage = Nothing
         Me.Btn_Left.SetTip = ""
-        Me.Btn_Left.ShowCaption = False
+        Me.Btn_Left.ShowCaption = True
         Me.Btn_Left.ShowIcon = False
         Me.Btn_Left.Size = New System.Drawing.Size(49, 97)
         Me.Btn_Left.TabIndex = 140
@@ -143,7 +143,7 @@ Partial Class ImagePreviewList
         Me.Btn_Right.Selected = False
         Me.Btn_Right.SelectedImage = Nothing
         Me.Btn_Right.SetTip = ""
-        Me.Btn_Right.ShowCaption = False
+        Me.Btn_Right.ShowCaption = True
         Me.Btn_Right.ShowIcon = False
         Me.Btn_Right.Size = New System.Drawing.Size(58, 97)
         Me.Btn_Right.TabIndex = 141
