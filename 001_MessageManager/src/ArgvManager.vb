@@ -16,11 +16,12 @@ Public Class ArgvManager
                     Continue For
                 End If
 
-                ' Add throws on a repeated switch; the catch logs it and returns only the pairs
-                ' parsed so far.
+                ' A repeated switch keeps its entry; later values for it are still read.
                 If pKey(0) = "-"c Then
                     key = pKey.Substring(1)
-                    parameters.Add(key, Nothing)
+                    If Not parameters.ContainsKey(key) Then
+                        parameters.Add(key, Nothing)
+                    End If
                     findKey = True
                 ElseIf findKey AndAlso Not String.IsNullOrEmpty(key) Then
                     ' Example: {"-o", "a.txt"} gives o = "a.txt"; a later value for the same
