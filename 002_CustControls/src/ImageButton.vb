@@ -83,7 +83,9 @@ Public Class ImageButton
         If point_y < Me.Padding.Top + 3 Then
             point_y = Me.Padding.Top + 3
         End If
-        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), New PointF(point_x, point_y))
+        Using brush As New SolidBrush(Me.ForeColor)
+            e.Graphics.DrawString(Me.Text, Me.Font, brush, New PointF(point_x, point_y))
+        End Using
     End Sub
 
     ''' <summary>
@@ -196,7 +198,9 @@ Public Class ImageButton
             SetBackgroudImage()
             ' Lets later edits to the set's images refresh the background. Each assignment adds a
             ' handler to the newly assigned set.
-            AddHandler _buttonBackground.PropertyChanged, Sub(sender, e) SetBackgroudImage()
+            If _buttonBackground IsNot Nothing Then
+                AddHandler _buttonBackground.PropertyChanged, Sub(sender, e) SetBackgroudImage()
+            End If
         End Set
     End Property
 End Class
