@@ -353,9 +353,9 @@ Partial Public Class ImageProcessBar
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
         If CanChangeProgressByMouse Then
             Me.IsMouseDown = True
-            ' Maps the press across the full Width. Example: Width 100, MaxValue 100, X 37 gives
-            ' 37.
-            Me.ValueTemp = CInt(Me.MaxValue * e.X / Me.Width)
+            ' Maps the press onto the track, measured from its left inset. Example: offset 8,
+            ' ProgressWidth 84, MaxValue 100, X 50 gives 50.
+            Me.ValueTemp = CInt(Me.MaxValue * (e.X - Me._elementOffset_h) / Me.ProgressWidth)
             ' The start point and value are kept so the drag moves relative to them.
             Me._mouseDownLocationX = e.X
             Me._mouseDownValue = Me.ValueTemp
@@ -378,7 +378,7 @@ Partial Public Class ImageProcessBar
 
         ' GetKeyState returns a negative value while the left button is down. A value of -1 or
         ' more means it is up, so a release outside the control still ends the drag.
-        If ApiFunction.GetKeyState(ApiStruct.VirtualKeyCodes.LeftButton) > -1 Then
+        If Me.IsMouseDown AndAlso ApiFunction.GetKeyState(ApiStruct.VirtualKeyCodes.LeftButton) > -1 Then
             OnMouseUp(e)
         End If
 
@@ -428,7 +428,9 @@ Partial Public Class ImageProcessBar
             If Not Me.ProgressBackImage Is Nothing Then
                 e.Graphics.DrawImage(Me.ProgressBackImage, Me._elementOffset_h, Me._elementOffset_v, ProgressWidth, ProgressHeight)
             Else
-                e.Graphics.FillRectangle(New SolidBrush(BackColor), Me._elementOffset_h, Me._elementOffset_v, ProgressWidth, ProgressHeight)
+                Using backBrush As New SolidBrush(BackColor)
+                    e.Graphics.FillRectangle(backBrush, Me._elementOffset_h, Me._elementOffset_v, ProgressWidth, ProgressHeight)
+                End Using
             End If
 
             ' Filled width is ProgressWidth * ValueTemp \ MaxValue, for example 86 * 50 \ 100 =
@@ -441,7 +443,9 @@ Partial Public Class ImageProcessBar
                     e.Graphics.DrawImage(ForeImage, New Rectangle(Me._elementOffset_h, Me._elementOffset_v, (ProgressWidth * ValueTemp) \ MaxValue, ProgressHeight), 0, 0, (ProgressWidth * ValueTemp) \ MaxValue, ForeImage.Height, GraphicsUnit.Pixel)
                 End If
             Else
-                e.Graphics.FillRectangle(New SolidBrush(ForeColor), Me._elementOffset_h, Me._elementOffset_v, (ProgressWidth * ValueTemp) \ MaxValue, ProgressHeight)
+                Using foreBrush As New SolidBrush(ForeColor)
+                    e.Graphics.FillRectangle(foreBrush, Me._elementOffset_h, Me._elementOffset_v, (ProgressWidth * ValueTemp) \ MaxValue, ProgressHeight)
+                End Using
             End If
         End If
 
@@ -451,7 +455,9 @@ Partial Public Class ImageProcessBar
             If Not ValueBtnImage Is Nothing Then
                 e.Graphics.DrawImage(ValueBtnImage, _valueBtnRectangle)
             Else
-                e.Graphics.FillEllipse(New SolidBrush(ValueBtnColor), _valueBtnRectangle)
+                Using btnBrush As New SolidBrush(ValueBtnColor)
+                    e.Graphics.FillEllipse(btnBrush, _valueBtnRectangle)
+                End Using
             End If
         End If
     End Sub
