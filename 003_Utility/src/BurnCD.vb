@@ -8,6 +8,7 @@ Public Class BurnCD
     Private Shared _isBurning As Boolean
     Private Shared _isStop As Boolean
     Private Shared _record As IRecorder
+    Private Shared ReadOnly _stateLock As New Object()
 
     Public Shared Function Burn(ByVal inFolder As String, ByVal letter As String, ByVal volumeName As String, ByVal callfunc As Action(Of Object, Object)) As Boolean
         ' Clear any stop request left from an earlier run, so it cannot cancel this burn.
@@ -30,8 +31,10 @@ Public Class BurnCD
         _record.SetUpdate(callfunc)
         ' A StopBurn that arrives before burning begins only sets _isStop, so Burn returns False
         ' here without starting.
-        If _isStop Then Return False
-        _isBurning = True
+        SyncLock _stateLock
+            If _isStop Then Return False
+            _isBurning = True
+        End SyncLock
         Dim ret As Boolean = _record.Burn(volumeName)
         _isBurning = False
         Trace.WriteLine("[Info] Burn" + If(ret, "Success", "Failed"))
@@ -39,12 +42,14 @@ Public Class BurnCD
     End Function
 
     Public Shared Sub StopBurn()
-        _isStop = True
-        ' The recorder is told to stop only while Burn is running; otherwise the flag alone takes
-        ' effect.
-        If _isBurning AndAlso _record IsNot Nothing Then
-            _record.StopBurn()
-        End If
+        SyncLock _stateLock
+            _isStop = True
+            ' The recorder is told to stop only while Burn is running; otherwise the flag alone takes
+            ' effect.
+            If _isBurning AndAlso _record IsNot Nothing Then
+                _record.StopBurn()
+            End If
+        End SyncLock
     End Sub
 
 End Class
