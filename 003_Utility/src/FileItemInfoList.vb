@@ -219,7 +219,8 @@ Public Class FileItemInfoList
     End Sub
 
     ''' <summary>
-    ''' Each named file moves to position i in the given order. Unknown names are skipped but
+    ''' Each named file moves to position i in the given order, or to the end when i is past
+    ''' the end. Unknown names are skipped but
     ''' still use up a position, and files not named end up after the named ones. fileNames must
     ''' not be Nothing, and no event is raised.
     ''' </summary>
@@ -230,7 +231,7 @@ Public Class FileItemInfoList
                 If _lstFileItemInfo(index).FileName = fileNames(i) Then
                     fileInfo = _lstFileItemInfo(index)
                     _lstFileItemInfo.RemoveAt(index)
-                    _lstFileItemInfo.Insert(i, fileInfo)
+                    _lstFileItemInfo.Insert(Math.Min(i, _lstFileItemInfo.Count), fileInfo)
                     Exit For
                 End If
             Next
