@@ -33,6 +33,10 @@ Public Class ThumbnailCreater
     ''' 开始创建缩略图
     ''' </summary>
     Public Function StartCreate(fileInfo As Utility.FileItemInfo) As Boolean
+        Dim convertOptionPtr As IntPtr = IntPtr.Zero
+        Dim optionMarshalled As Boolean = False
+        Dim itemPtr As IntPtr = IntPtr.Zero
+        Dim itemType As Type = Nothing
         Try
             resetFolder(fileInfo.ScreenshotFolder)
 
@@ -63,8 +67,9 @@ Public Class ThumbnailCreater
             ' cbSize must be set before allocating and copying, since it sizes the buffer and
             ' travels inside it. Later edits to convertOption do not reach the native copy.
             convertOption.cbSize = Marshal.SizeOf(convertOption)  '结构体大小
-            Dim convertOptionPtr = Marshal.AllocHGlobal(convertOption.cbSize)
+            convertOptionPtr = Marshal.AllocHGlobal(convertOption.cbSize)
             Marshal.StructureToPtr(convertOption, convertOptionPtr, False)
+            optionMarshalled = True
 
             Dim mediaItem = fileInfo.MediaItem
             mediaItem.AudioDisable = 1
@@ -73,8 +78,9 @@ Public Class ThumbnailCreater
             If (mediaItem.MediaEndPos - mediaItem.MediaStartPos) > 30000000L Then
                 mediaItem.MediaEndPos = mediaItem.MediaStartPos + 30000000L
             End If
-            Dim itemPtr As IntPtr = Marshal.AllocHGlobal(mediaItem.Cbsize)
+            itemPtr = Marshal.AllocHGlobal(mediaItem.Cbsize)
             Marshal.StructureToPtr(mediaItem, itemPtr, False)
+            itemType = mediaItem.GetType()
 
             _timeLineConverter = EncoderDLL.VideoConverter_CreateConverterObj()
             ' StopCreate aborts only while this flag is set, so it is raised just before the
@@ -89,6 +95,11 @@ Public Class ThumbnailCreater
             End If
         Catch ex As Exception
             Trace.WriteLine("[Error] Failed to convert titles of a film, error:" & vbLf & ex.Message)
+        Finally
+            If itemType IsNot Nothing Then Marshal.DestroyStructure(itemPtr, itemType)
+            If itemPtr <> IntPtr.Zero Then Marshal.FreeHGlobal(itemPtr)
+            If optionMarshalled Then Marshal.DestroyStructure(convertOptionPtr, GetType(MediaInfo.ConvertOption))
+            If convertOptionPtr <> IntPtr.Zero Then Marshal.FreeHGlobal(convertOptionPtr)
         End Try
         Return False
     End Function
