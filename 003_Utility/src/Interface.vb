@@ -72,7 +72,7 @@ Public Class [Interface]
     Public Shared Function Rec_GetDiscInfoEx(ByRef IsDiscBlank As Boolean, ByRef IsDiscWriteable As Boolean, ByRef DiscType As Integer, ByRef DiscRemainCapability As ULong) As Integer
     End Function
     <DllImport("RecLib.dll", CallingConvention:=CallingConvention.StdCall)> _
-    Public Shared Function Rec_GetTrackInfo(ByVal DeviceId As Byte, ByVal ImageFileName As String, <MarshalAs(UnmanagedType.LPArray)> ByRef pDiscTrack_Info As DISCTRACK_INFO()) As Integer
+    Public Shared Function Rec_GetTrackInfo(ByVal DeviceId As Byte, ByVal ImageFileName As String, <MarshalAs(UnmanagedType.LPArray), [In](), Out()> ByVal pDiscTrack_Info As DISCTRACK_INFO()) As Integer
     End Function
     ''' <summary>
     ''' Both buffers are allocated by the caller, and the DLL gets only their addresses, so they
