@@ -117,7 +117,7 @@ Public Class ParamLists
         Dim chArr As Char() = src.ToCharArray()
         Dim tmp As Byte() = Encoding.Unicode.GetBytes(chArr)
         If Encoding.Unicode.GetByteCount(src) > length Then
-            Return Encoding.Unicode.GetString(tmp, 0, length) & "..."
+            Return Encoding.Unicode.GetString(tmp, 0, length - (length Mod 2)) & "..."
         End If
         Return Encoding.Unicode.GetString(tmp)
     End Function
