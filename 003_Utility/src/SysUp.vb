@@ -61,13 +61,26 @@ Public Class SysUp
                 '不存在该文件
                 listFile.Add(serverFileName)
                 localCount += 1
-            ElseIf indexVersion > -1 AndAlso serverFileVer.CompareTo(localArList(indexVersion + 1).ToString()) > 0 Then
+            ElseIf indexVersion > -1 AndAlso CompareVer(serverFileVer, localArList(indexVersion + 1).ToString()) > 0 Then
                 '存在该文件，需检测版本版本  返回1 则表示文件需更新
                 listFile.Add(serverFileName)
                 localCount += 1
             End If
         Next
         Return localCount
+    End Function
+
+    Private Shared Function CompareVer(ByVal a As String, ByVal b As String) As Integer
+        Dim pa() As String = a.Split("."c)
+        Dim pb() As String = b.Split("."c)
+        For i As Integer = 0 To Math.Max(pa.Length, pb.Length) - 1
+            Dim na As Integer = 0
+            Dim nb As Integer = 0
+            If i < pa.Length AndAlso Not Integer.TryParse(pa(i), na) Then Return a.CompareTo(b)
+            If i < pb.Length AndAlso Not Integer.TryParse(pb(i), nb) Then Return a.CompareTo(b)
+            If na <> nb Then Return na.CompareTo(nb)
+        Next
+        Return 0
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -99,7 +112,10 @@ Public Class SysUp
         Dim serverFile As String = downpath & "/UpdateList.xml"     '用于存储远程文件列表
         Try
             Dim myred As HttpWebRequest = CType(WebRequest.Create(UpdateXMLUrl), HttpWebRequest)
-            Dim size As Long = myred.GetResponse().ContentLength
+            Dim size As Long
+            Using resp As WebResponse = myred.GetResponse()
+                size = resp.ContentLength
+            End Using
             If size > 0 Then
                 Try
                     Dim wc As New WebClient()
@@ -123,7 +139,11 @@ Public Class SysUp
         If Not Directory.Exists(tempUpdatePath) Then Directory.CreateDirectory(tempUpdatePath)
         Try
             Dim updateClient As New WebClient()
-            If updateClient.OpenRead(UpdateXMLUrl).CanRead Then
+            Dim canRead As Boolean
+            Using s As Stream = updateClient.OpenRead(UpdateXMLUrl)
+                canRead = s.CanRead
+            End Using
+            If canRead Then
                 ' This flag is only ever set to True here. A failed load leaves the earlier value.
                 IsPingUpdateUrl = True
                 Dim data As XElement = XElement.Load(UpdateXMLUrl)
@@ -151,8 +171,8 @@ Public Class SysUp
     End Sub
 
     ''' <summary>
-    ''' True only when the server's AutoVersion string, trimmed, sorts after the local release
-    ''' version. An empty AutoVersion gives False.
+    ''' True only when the server's AutoVersion, trimmed, is a higher version than the local
+    ''' release version, compared number by number. An empty AutoVersion gives False.
     ''' </summary>
     Public Shared Function NeedUpdate() As Boolean
         LoadUpdateXML()
@@ -161,7 +181,7 @@ Public Class SysUp
         If String.IsNullOrEmpty(AutoVersion) Then
             Return False
         Else
-            If Not (AutoVersion.Trim.CompareTo(UpdateVersion.Trim) > 0) Then
+            If Not (CompareVer(AutoVersion.Trim, UpdateVersion.Trim) > 0) Then
                 Return False
             Else
                 needNew = True
