@@ -38,10 +38,15 @@ Public NotInheritable Class ThumbnailManager
         ptrTemp = Marshal.StringToHGlobalUni(fileName)
         Dim strPath As IntPtr = Marshal.StringToHGlobalUni(thuPath)
 
-        If 0 = EncoderDLL.GetMediaInfo2(ptrTemp, strPath, ptrInfo, pos) AndAlso _
-           System.IO.File.Exists(thuPath) Then
-            Return thuPath
-        End If
+        Try
+            If 0 = EncoderDLL.GetMediaInfo2(ptrTemp, strPath, ptrInfo, pos) AndAlso _
+               System.IO.File.Exists(thuPath) Then
+                Return thuPath
+            End If
+        Finally
+            Marshal.FreeHGlobal(ptrTemp)
+            Marshal.FreeHGlobal(strPath)
+        End Try
 
         Return Nothing
     End Function
