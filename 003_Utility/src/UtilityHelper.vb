@@ -219,7 +219,7 @@ Public Class UtilityHelper
             Dim obj As T = CType(Marshal.PtrToStructure(p, GetType(T)), T)
             result.Add(obj)
             i += 1
-            p = New IntPtr(p.ToInt32() + Marshal.SizeOf(GetType(T)))
+            p = New IntPtr(p.ToInt64() + Marshal.SizeOf(GetType(T)))
         End While
 
         Return result
