@@ -350,7 +350,7 @@ Public Class VideoPlay
         Dim seconds As Integer = 0
         hour = CType(Fix(totalseconds / 3600), Integer)
         If totalseconds Mod 3600 <> 0 Then
-            minutes = CType(Fix(totalseconds Mod 3600 / 60), Integer)
+            minutes = CType(Fix((totalseconds Mod 3600) / 60), Integer)
         End If
         If totalseconds Mod 3600 Mod 60 <> 0 Then
             seconds = totalseconds Mod 3600 Mod 60
