@@ -78,6 +78,7 @@ Public Class XmlHelper
 
             doc.Save(path)
         Catch
+            Throw
         End Try
     End Sub
 
@@ -132,6 +133,7 @@ Public Class XmlHelper
             End If
             doc.Save(path)
         Catch
+            Throw
         End Try
     End Sub
 
@@ -143,11 +145,18 @@ Public Class XmlHelper
      ByVal FileTitle As String, ByVal FileEx As String, ByVal FileLength As String)
         ' There is no Try here, so load and XPath failures reach the caller.
         If (Not File.Exists(path)) Then
-            File.Create(path)
+            File.Create(path).Close()
         End If
         Dim doc As New XmlDocument()
         doc.XmlResolver = Nothing
-        doc.Load(path)
+        If New FileInfo(path).Length = 0 Then
+            Dim parent As XmlNode = doc
+            For Each part As String In node.Split(New Char() {"/"c}, System.StringSplitOptions.RemoveEmptyEntries)
+                parent = parent.AppendChild(doc.CreateElement(part))
+            Next
+        Else
+            doc.Load(path)
+        End If
         Dim xn As XmlNode = doc.SelectSingleNode(node)
         ' Record layout read back by GetNode and checkValueExists. Element names are
         ' case-sensitive, so "CanLoad" must match there.
