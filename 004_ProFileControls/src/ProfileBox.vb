@@ -497,6 +497,7 @@ Public Class ProfileBox
         Dim font As New Font("Microsoft Sans Serif", 10.0!, FontStyle.Bold, GraphicsUnit.Point, CType(134, Byte))
         Dim brush As Brush = New SolidBrush(Color.White)
         Dim sz As SizeF = g.MeasureString(p, font)
+        g.Dispose()
         Dim bmp As New Bitmap(CType((sz.Width), Integer), CType((sz.Width), Integer))
 
         FWeight = CType(sz.Width, Integer)
@@ -511,6 +512,7 @@ Public Class ProfileBox
         g1.RotateTransform(270)
         g1.TranslateTransform(-CType((sz.Width), Integer) \ 2, -CType((sz.Width), Integer) \ 2)
 
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
 
         g1.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
@@ -518,6 +520,8 @@ Public Class ProfileBox
         g1.DrawString(p, font, brush, New PointF(0, 0))
         g1.ResetTransform()
         g1.Dispose()
+        brush.Dispose()
+        font.Dispose()
 
         Return bmp
     End Function
@@ -670,8 +674,10 @@ Public Class ProfileBox
     End Sub
 
     Private Sub pan_device_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pan_device.Paint
-        e.Graphics.FillRectangle(New SolidBrush(Me.DeviceLeftColor), New Rectangle(0, 0, _
-             Me.Group_pan_left, Me.pan_device.Height))
+        Using br As New SolidBrush(Me.DeviceLeftColor)
+            e.Graphics.FillRectangle(br, New Rectangle(0, 0, _
+                 Me.Group_pan_left, Me.pan_device.Height))
+        End Using
 
         Dim pHeight As Integer = 0
         Dim pWeith As Integer = 0
@@ -683,14 +689,17 @@ Public Class ProfileBox
         If pWeith <= Me.pan_device.Height Then
             e.Graphics.DrawImage(fBmp, New System.Drawing.Point((Me.Group_pan_left - pHeight) >> 1, (Me.pan_device.Height - pWeith) >> 1))
         End If
+        fBmp.Dispose()
 
         e.Graphics.DrawLine(Me._pen_line, New Point(0, 0), New Point(Me.pan_device.Width, 0))
         e.Graphics.DrawLine(Me._pen_line, New Point(Me.Group_pan_left, 0), New Point(Me.Group_pan_left, Me.pan_device.Height))
     End Sub
 
     Private Sub pan_format_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pan_format.Paint
-        e.Graphics.FillRectangle(New SolidBrush(Me.FormatLeftColor), New Rectangle(0, 0, _
-            Me.Group_pan_left, Me.pan_format.Height))
+        Using br As New SolidBrush(Me.FormatLeftColor)
+            e.Graphics.FillRectangle(br, New Rectangle(0, 0, _
+                Me.Group_pan_left, Me.pan_format.Height))
+        End Using
         Dim pHeight As Integer = 0
         Dim pWeith As Integer = 0
         Dim strImgName As String = "Format"
@@ -699,6 +708,7 @@ Public Class ProfileBox
         If pWeith <= Me.pan_format.Height Then
             e.Graphics.DrawImage(fBmp, New System.Drawing.Point((Me.Group_pan_left - pHeight) >> 1, (Me.pan_format.Height - pWeith) >> 1))
         End If
+        fBmp.Dispose()
         e.Graphics.DrawLine(Me._pen_line, New Point(0, 0), New Point(Me.pan_format.Width, 0))
         e.Graphics.DrawLine(Me._pen_line, New Point(Me.Group_pan_left, 0), New Point(Me.Group_pan_left, Me.pan_format.Height))
     End Sub
@@ -792,7 +802,7 @@ Public Class ProfileBox
 
         Dim my_search As String = text.ToLower
 
-        Dim keys_search As String() = my_search.Split(New Char() {" "c})
+        Dim keys_search As String() = my_search.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
         Try
             Me.GetSearchResult(keys_search, Me.pan_format.Controls, results)
@@ -841,7 +851,7 @@ Public Class ProfileBox
 
             ElseIf Me.SelectedSubItem.Top + Me.SelectedSubItem.Height > Me.Height Then
                 v = Me.SelectedSubItem.Top + _
-                    Me.SelectedSubItem.Height - Me.DisplayRectangle.Top - Me.Height
+                    Me.SelectedSubItem.Height - Me.pan_sub.DisplayRectangle.Top - Me.Height
 
             Else
                 Return
