@@ -349,6 +349,7 @@ Partial Public Class ProfileManager
                     Return False
                 End If
                 Dim sheetImage As Image = Image.FromFile(strPicFile)
+                Try
 
                 Dim staticProperty As XmlNode = sheet.SelectSingleNode("Item")
                 If staticProperty Is Nothing Then
@@ -409,7 +410,9 @@ Partial Public Class ProfileManager
 
                 Next
 
-                sheetImage.Dispose()
+                Finally
+                    sheetImage.Dispose()
+                End Try
             Next
 
         Catch ex As Exception
