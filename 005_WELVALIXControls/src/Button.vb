@@ -36,6 +36,7 @@ Partial Public Class Button
         AddHandler Me.TextChanged, AddressOf Button_TextChanged
         AddHandler Me.SizeChanged, AddressOf Button_SizeChanged
         AddHandler Me.FontChanged, AddressOf Button_FontChanged
+        AddHandler Me.Disposed, AddressOf Button_Disposed
 
     End Sub
 
@@ -129,7 +130,12 @@ Partial Public Class Button
         Me.UpdateTextPoint()
     End Sub
     Private Sub Button_ForeColorChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim oldBrush As Brush = Me._textBrush
         Me._textBrush = New SolidBrush(MyBase.ForeColor)
+        If oldBrush IsNot Nothing Then oldBrush.Dispose()
+    End Sub
+    Private Sub Button_Disposed(ByVal sender As Object, ByVal e As EventArgs)
+        If Me._textBrush IsNot Nothing Then Me._textBrush.Dispose()
     End Sub
     Private Sub Button_SizeChanged(ByVal sender As Object, ByVal e As EventArgs)
         Me.UpdateTextPoint()
@@ -288,9 +294,11 @@ Partial Public Class Button
             Me.SetBackgroudImage()
             ' Any property change on the image set picks the background again, so swapping one
             ' state's image shows at once if that state is active.
-            AddHandler Me._buttonBackground.PropertyChanged, Sub(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs)
-                                                                 Me.SetBackgroudImage()
-                                                             End Sub
+            If Me._buttonBackground IsNot Nothing Then
+                AddHandler Me._buttonBackground.PropertyChanged, Sub(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs)
+                                                                     Me.SetBackgroudImage()
+                                                                 End Sub
+            End If
 
         End Set
         Get
