@@ -434,10 +434,9 @@ Partial Public Class ImageButton
             ' State 5 has no case here, because a disabled control is handled by the branch above.
             Select Case MouseEn
                 Case 1
-                    If RBtnBmp.Normal IsNot Nothing Then
-                        ' The check looks only at the RBtnBmp image. While BtnState is True, the
-                        ' matching MBtnBmp image must also be set, because DrawImage throws on
-                        ' Nothing.
+                    If (If(BtnState, MBtnBmp.Normal, RBtnBmp.Normal)) IsNot Nothing Then
+                        ' The check looks at the image from the set that BtnState selects, because
+                        ' DrawImage throws on Nothing.
                         If BtnState Then
                             h.DrawImage(MBtnBmp.Normal, 0, 0)
                         Else
@@ -509,6 +508,7 @@ Partial Public Class ImageButton
                 loc = New PointF(i, (MyBase.Height - wid.Height) / 2)
             End If
             g.DrawString(tmp, Font, textBrush, loc)
+            textBrush.Dispose()
         End If
 
         h.Dispose()
