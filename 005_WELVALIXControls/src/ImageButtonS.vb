@@ -270,8 +270,10 @@ Public Class ImageButtonS
 
 #Region "IButtonControl implementation"
     Public Sub PerformClick() Implements IButtonControl.PerformClick
-        ' Raises Click through the base class directly. The Enabled state is not checked here.
-        MyBase.OnClick(EventArgs.Empty)
+        ' Raises Click through the base class directly, only while the button is enabled.
+        If Enabled Then
+            MyBase.OnClick(EventArgs.Empty)
+        End If
     End Sub
 #End Region ' IButtonControl implementation
 
@@ -301,9 +303,9 @@ Public Class ImageButtonS
             Me.Focus()
 
             ' Runs the release path first, so up and down are reset and UpImage shows whenever
-            ' DownImage is Nothing. MouseUp subscribers also fire here, with Nothing as the event
+            ' DownImage is Nothing. MouseUp subscribers also fire here, with the press's event
             ' args.
-            OnMouseUp(Nothing)
+            OnMouseUp(e)
             ' Must follow the call above, which has just set up to True.
             up = False
             down = True
@@ -353,8 +355,14 @@ Public Class ImageButtonS
         If (Enabled) Then
             down = False
             up = True
-            ' Unlike the press path, this assigns UpImage without checking for Nothing.
-            Image = BackControlImage.UpImage
+            ' Falls back to HoverImage or NormalImage when no up image is given.
+            If BackControlImage.UpImage IsNot Nothing Then
+                Image = BackControlImage.UpImage
+            ElseIf hover AndAlso BackControlImage.HoverImage IsNot Nothing Then
+                Image = BackControlImage.HoverImage
+            Else
+                Image = BackControlImage.NormalImage
+            End If
         End If
 
         MyBase.OnMouseUp(e)
@@ -381,6 +389,7 @@ Public Class ImageButtonS
             Dim pos As New PointF((Me.Width \ 2S) - (strSize.Width / 2S), (Me.Height \ 2S) - (strSize.Height / 2S))
 
             pe.Graphics.DrawString(Text, Font, sb, pos)
+            sb.Dispose()
         End If
     End Sub
 
