@@ -90,15 +90,17 @@ Public Class WELVALIXControlsTests
 
     <Fact>
     Public Sub SeekBarPressAndReleaseSetsValueClampedToMax()
-        Dim bar As New PlayProgressBar With {.MaxValue = 100}
+        Dim bar As New PlayProgressBar With {.MaxValue = 100, .Size = New Size(114, 14)}
+        ' Load lays out the track: Height 14 gives an offset of 7 and a track 100 wide.
+        bar.CreateControl()
         Dim seen As Long = -1, valueDuringEvent As Long = -1
         AddHandler bar.DragValueChanged, Sub(s, e)
                                              seen = e.NewValue
                                              valueDuringEvent = bar.Value
                                          End Sub
-        ' A press jumps to X scaled by Width: 100 * 30 / 100.
-        Raise(bar, "OnMouseDown", Mouse(30))
-        Raise(bar, "OnMouseUp", Mouse(30))
+        ' A press jumps to X on the track: 100 * (37 - 7) / 100.
+        Raise(bar, "OnMouseDown", Mouse(37))
+        Raise(bar, "OnMouseUp", Mouse(37))
         Assert.Equal(30L, seen)
         Assert.Equal(0L, valueDuringEvent)
         Assert.Equal(30L, bar.Value)

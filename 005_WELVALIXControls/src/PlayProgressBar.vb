@@ -57,9 +57,10 @@ Public Class PlayProgressBar
 
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
         If Me.CanChangeProgressByMouse Then
-            ' A click jumps straight to the clicked point, scaled by the full Width. With
-            ' MaxValue 100 and Width 200, a click at X 50 gives 25.
-            ValueTemp = Me.MaxValue * e.X / Me.Width
+            ' A click jumps straight to the clicked point on the track, measured from the track
+            ' offset and scaled by ProgressWidth. With MaxValue 100, offset 7 and ProgressWidth
+            ' 86, a click at X 50 gives 50.
+            ValueTemp = Me.MaxValue * (e.X - _elementOffset_x) / CLng(Me.ProgressWidth)
             _isMouseDown = True
             IsMouseDown_btn = True
             ' The drag is measured from these, so later moves are relative to where the button
@@ -132,7 +133,9 @@ Public Class PlayProgressBar
         If Not ProgressBackImage Is Nothing Then
             e.Graphics.DrawImage(ProgressBackImage, _elementOffset_x, _elementOffset_y, Me.ProgressWidth, Me.ProgressHeight)
         Else
-            e.Graphics.FillRectangle(New System.Drawing.SolidBrush(Me.BackColor), _elementOffset_x, _elementOffset_y, Me.ProgressWidth, Me.ProgressHeight)
+            Using backBrush As New System.Drawing.SolidBrush(Me.BackColor)
+                e.Graphics.FillRectangle(backBrush, _elementOffset_x, _elementOffset_y, Me.ProgressWidth, Me.ProgressHeight)
+            End Using
         End If
         ' A zero value or the absence of ForeImage both fall to the colour fill. At zero that
         ' fill has width 0.
@@ -146,7 +149,9 @@ Public Class PlayProgressBar
                 e.Graphics.DrawImage(ForeImage, New Rectangle(_elementOffset_x, _elementOffset_y, ProgressWidth * ValueTemp \ MaxValue, ProgressHeight), 0, 0, ProgressWidth * ValueTemp \ MaxValue, ForeImage.Height, GraphicsUnit.Pixel)
             End If
         Else
-            e.Graphics.FillRectangle(New System.Drawing.SolidBrush(Me.ForeColor), _elementOffset_x, _elementOffset_y, ProgressWidth * ValueTemp \ MaxValue, ProgressHeight)
+            Using foreBrush As New System.Drawing.SolidBrush(Me.ForeColor)
+                e.Graphics.FillRectangle(foreBrush, _elementOffset_x, _elementOffset_y, ProgressWidth * ValueTemp \ MaxValue, ProgressHeight)
+            End Using
         End If
         ' The knob appears only while the mouse is over the control, unless
         ' AlwayShowProgressBtn is set.
@@ -154,7 +159,9 @@ Public Class PlayProgressBar
             If Not ValueBtnImage Is Nothing Then
                 e.Graphics.DrawImage(ValueBtnImage, ValueBtnRectangle)
             Else
-                e.Graphics.FillEllipse(New System.Drawing.SolidBrush(ValueBtnColor), ValueBtnRectangle)
+                Using btnBrush As New System.Drawing.SolidBrush(ValueBtnColor)
+                    e.Graphics.FillEllipse(btnBrush, ValueBtnRectangle)
+                End Using
             End If
 
         End If
@@ -379,8 +386,8 @@ Public Class PlayProgressBar
             ' repainting on every mouse move.
             If _valueBtnImage IsNot value Then
                 _valueBtnImage = value
-                BtnRectangleChanged(Me, New EventArgs())
                 SetElementOffset()
+                BtnRectangleChanged(Me, New EventArgs())
                 ' Only the knob's new area is invalidated.
                 Me.Invalidate(ValueBtnRectangle)
             End If
