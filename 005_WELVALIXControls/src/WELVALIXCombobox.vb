@@ -63,12 +63,14 @@ Inherits ComboBox
 
       End If
     End If
-    Dim text_bound As New Rectangle(img_bound.Right + 2, (img_bound.Y), e.Bounds.Width - img_bound.Width - 2, e.Bounds.Height - (-2))
+    Dim text_bound As New Rectangle(img_bound.Right + 2, (e.Bounds.Y), e.Bounds.Width - img_bound.Width - 2, e.Bounds.Height - (-2))
     Dim sText As String = Me.Items(e.Index).ToString()
     Dim drawFormat As New StringFormat()
     drawFormat.LineAlignment = System.Drawing.StringAlignment.Center
     Dim textBrush = New SolidBrush(itemForeColor)
     e.Graphics.DrawString(sText, e.Font, textBrush, text_bound, drawFormat)
+    textBrush.Dispose()
+    drawFormat.Dispose()
     MyBase.OnDrawItem(e)
 
   End Sub
