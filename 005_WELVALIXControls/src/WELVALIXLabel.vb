@@ -50,6 +50,7 @@ Partial Public Class WELVALIXLabel
         ' does not resize.
         If Not _isInitSize AndAlso _isAutoSize Then UpSize()
         If Font IsNot Nothing AndAlso _brush IsNot Nothing AndAlso Not String.IsNullOrEmpty(Text) Then
+            _brush.Dispose()
             _brush = New SolidBrush(ForeColor)
             e.Graphics.DrawString(Text, Font, _brush, New Rectangle(_textPoint, New Size(Width - _textPoint.X, Height - _textPoint.Y)))
         End If
