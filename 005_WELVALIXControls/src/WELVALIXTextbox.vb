@@ -154,8 +154,9 @@ Imports System.Runtime.InteropServices
                     ' 100x20 control is drawn as 99x19, which fills columns 0 to 99 and rows 0 to
                     ' 19.
                     g.DrawRectangle(p, 0, 0, Me.Width - 1, Me.Height - 1)
-                    p.Dispose()
+                    g.Dispose()
                 End If
+                p.Dispose()
                 m.Result = IntPtr.Zero
                 ReleaseDC(m.HWnd, hDC)
             End If
