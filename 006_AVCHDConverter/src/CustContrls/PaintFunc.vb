@@ -8,8 +8,11 @@ Friend Class PaintFunc
         ' Shrinks by one so the right and bottom strokes land on the last visible pixel. For
         ' example, 100x30 at 0,0 gives Right 99 and Bottom 29.
         rectangle = New Rectangle(rectangle.X, rectangle.Y, rectangle.Width - 1, rectangle.Height - 1)
-        Dim border As Pen = New Pen(borderColor, borderWidth)
-        g.DrawPath(border, getRoundRectangle(rectangle, r))
+        Using border As Pen = New Pen(borderColor, borderWidth)
+            Using path As GraphicsPath = getRoundRectangle(rectangle, r)
+                g.DrawPath(border, path)
+            End Using
+        End Using
     End Sub
 
 
