@@ -45,9 +45,10 @@ Friend Class FormStyleFunc
         list.Add(New Point(1, h - 8))
         list.Add(New Point(0, h - 10))
         Dim polyPoint As Point() = list.ToArray()
-        Dim gPath As New System.Drawing.Drawing2D.GraphicsPath()
-        gPath.AddPolygon(polyPoint)
-        sender.Region = New Region(gPath)
+        Using gPath As New System.Drawing.Drawing2D.GraphicsPath()
+            gPath.AddPolygon(polyPoint)
+            sender.Region = New Region(gPath)
+        End Using
     End Sub
     ''' <summary>
     ''' Panels are searched recursively; other controls are translated and then searched too, so the
