@@ -60,6 +60,7 @@ Partial Public Class FrmCustomize
 
             If checkedNodes = 0 Then
                 parent.Checked = False
+                parent.StateImageIndex = 0
             End If
 
 
@@ -67,6 +68,7 @@ Partial Public Class FrmCustomize
             ' none are.
             If checkedNodes = parent.Nodes.Count Then
                 parent.Checked = True
+                parent.StateImageIndex = 1
             End If
 
 
