@@ -259,8 +259,9 @@ Partial Public Class FrmEditVideo
         FadeOut = CInt(Fix(Track_VolumeFadeOut.Value / 100))
         FadeIn = CInt(Fix(Track_VolumeFadeIn.Value / 100))
         max = CInt(Fix(play_Bar.MaxValue / 1000000))
-        ' Same cap as the transition fades, but with no floor at zero here.
+        ' Same cap as the transition fades, with the same floor at zero.
         val = max - FadeOut
+        If (val <= 0) Then val = 0
         If FadeIn > val Then
             FadeIn = val
             Track_VolumeFadeIn.Value = (FadeIn * 100)
@@ -532,7 +533,7 @@ Partial Public Class FrmEditVideo
                 Btn_Play.ButtonState = False
                 Dim resultText As String = MediaInfoDLL.GetErrorString(CType(resultCode, MediaInfoDLL.ResultCode))
                 If Not String.IsNullOrEmpty(resultText) Then
-
+                    ShowMessage.MsgBox.Show("Information", resultText, ShowMessage.MsgBtn.OK, ShowMessage.MsgPicBox.Error, False)
 
                 End If
 
