@@ -256,6 +256,7 @@ Public Class FrmMetadata1
     ''' </summary>
     Private Shared ECM_FIRST As UInt32 = &H1500UI
     Private Shared EM_SETCUEBANNER As UInt32 = ECM_FIRST + 1
+    Private Shared CB_SETCUEBANNER As UInt32 = &H1703UI
     <DllImport("user32.dll", EntryPoint:="SendMessage", CharSet:=CharSet.Auto)>
     Private Shared Function SendMessage(hWnd As HandleRef, Msg As UInt32, wParam As IntPtr, lParam As String) As IntPtr
     End Function
@@ -305,6 +306,7 @@ Public Class FrmMetadata1
             Audio_PicBox.Image = Nothing
 
             Video_PicBox.Image = VideoPlay.ThumbAsJPG(tempImage, Audio_PicBox.Width, Audio_PicBox.Height, False)
+            tempImage.Dispose()
             Audio_PicBox.Image = Video_PicBox.Image
         End If
     End Sub
@@ -368,14 +370,14 @@ Public Class FrmMetadata1
         Me.Audio_Comment_TextBox.Text = data.Comment
         Me.Audio_Artist_TextBox.Text = data.Arist
         Dim genre = If(IsNothing(data.Genre), GenreType(0), data.Genre)
-        ' The genre is sent twice: once as the cue banner and once as the text. A wParam of 1 asks
-        ' for the hint to stay visible while the control has focus.
-        SendMessage(New HandleRef(Me.Audio_Gener_ComBox, Me.Audio_Gener_ComBox.Handle), EM_SETCUEBANNER, New IntPtr(1), genre)
+        ' The genre is sent twice: once as the cue banner and once as the text. The combo box
+        ' takes its own cue banner message, whose wParam is unused and must be zero.
+        SendMessage(New HandleRef(Me.Audio_Gener_ComBox, Me.Audio_Gener_ComBox.Handle), CB_SETCUEBANNER, IntPtr.Zero, genre)
         Me.Audio_Gener_ComBox.Text = genre
         Me.Audio_Composer_TextBox.Text = data.Composer
         Me.Audio_Album_TextBox.Text = data.Album
         Me.Audio_Album_Arist_TextBox.Text = data.Album_Artist
-        If IsNothing(data.ImagePath) Then
+        If String.IsNullOrEmpty(data.ImagePath) Then
             Video_PicBox.Image = TempPicBox.Image
             Audio_PicBox.Image = Video_PicBox.Image
         Else
@@ -433,6 +435,7 @@ Public Class FrmMetadata1
                     metaInfo.ImagePath = imageName
                 End If
                 Audio_PicBox.Image = VideoPlay.ThumbAsJPG(image, Video_PicBox.Width, Video_PicBox.Height, False)
+                image.Dispose()
                 Video_PicBox.Image = Audio_PicBox.Image
             End If
         Else
@@ -562,7 +565,7 @@ Public Class FrmMetadata1
 
     Private Sub Public_TextBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Audio_Truck1_TextBox.KeyPress, Audio_Truck2_TextBox.KeyPress, Audio_Disk1_TextBox.KeyPress, Audio_Disk2_TextBox.KeyPress, Audio_Year_TextBox.KeyPress
         ' Char.IsNumber also accepts full-width digits typed through the IME enabled on these
-        ' boxes, which is why ToDBC runs before Integer.Parse. ChrW(8) is Backspace. Pasted text
+        ' boxes, which is why ToDBC runs before Integer.TryParse. ChrW(8) is Backspace. Pasted text
         ' does not pass through KeyPress.
         If Char.IsNumber(e.KeyChar) OrElse e.KeyChar = CChar(ChrW(8)) Then
             e.Handled = False
@@ -627,7 +630,9 @@ Public Class FrmMetadata1
 
         End If
         If imgPath <> "" Then
-            Audio_PicBox.Image = VideoPlay.ThumbAsJPG(System.Drawing.Image.FromFile(imgPath), Audio_PicBox.Width, Audio_PicBox.Height, False)
+            Using sourceImage = System.Drawing.Image.FromFile(imgPath)
+                Audio_PicBox.Image = VideoPlay.ThumbAsJPG(sourceImage, Audio_PicBox.Width, Audio_PicBox.Height, False)
+            End Using
             If ImgPreList.SelectedIndex < 0 OrElse ImgPreList.SelectedIndex >= _itemOptions.Count Then
                 Return
             End If
@@ -678,8 +683,8 @@ Public Class FrmMetadata1
             Return
         End If
         Dim stepmetaInfomation = _itemOptions(ImgPreList.SelectedIndex)
-        ' This stores an empty path, not Nothing. GetDataByMetaData shows the placeholder only for
-        ' Nothing and passes an empty path to SetPictureBoxImage, which ignores it.
+        ' This stores an empty path, not Nothing. GetDataByMetaData shows the placeholder for
+        ' both.
         stepmetaInfomation.ImagePath = ""
 
         _itemOptions(ImgPreList.SelectedIndex) = stepmetaInfomation
@@ -790,11 +795,13 @@ Public Class FrmMetadata1
         ' A track number is stored only when both boxes are filled, as "first/second": 3 and 12
         ' give "3/12". Emptying either box leaves the previous value in _itemOptions.
         If Audio_Truck2_TextBox.Text <> "" AndAlso Audio_Truck1_TextBox.Text <> "" Then
-            ' The parsed numbers are not kept; Integer.Parse only validates here. It throws
-            ' FormatException or OverflowException before anything is stored, for example with
-            ' more than ten digits.
-            Dim number1 = Integer.Parse(ToDBC(Audio_Truck1_TextBox.Text))
-            Dim number2 = Integer.Parse(ToDBC(Audio_Truck2_TextBox.Text))
+            ' The parsed numbers are not kept; Integer.TryParse only validates here. Text that is
+            ' not a valid number, for example with more than ten digits, returns before anything
+            ' is stored.
+            Dim number1, number2 As Integer
+            If Not Integer.TryParse(ToDBC(Audio_Truck1_TextBox.Text), number1) OrElse Not Integer.TryParse(ToDBC(Audio_Truck2_TextBox.Text), number2) Then
+                Return
+            End If
 
             If ImgPreList.SelectedIndex < 0 OrElse ImgPreList.SelectedIndex >= _itemOptions.Count OrElse (Not isCan) Then
                 Return
@@ -807,8 +814,10 @@ Public Class FrmMetadata1
     End Sub
     Private Sub Audio_TruckNumber2_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Audio_Truck2_TextBox.TextChanged
         If Audio_Truck2_TextBox.Text <> "" AndAlso Audio_Truck1_TextBox.Text <> "" Then
-            Dim number1 = Integer.Parse(ToDBC(Audio_Truck1_TextBox.Text))
-            Dim number2 = Integer.Parse(ToDBC(Audio_Truck2_TextBox.Text))
+            Dim number1, number2 As Integer
+            If Not Integer.TryParse(ToDBC(Audio_Truck1_TextBox.Text), number1) OrElse Not Integer.TryParse(ToDBC(Audio_Truck2_TextBox.Text), number2) Then
+                Return
+            End If
 
             If ImgPreList.SelectedIndex < 0 OrElse ImgPreList.SelectedIndex >= _itemOptions.Count OrElse (Not isCan) Then
                 Return
@@ -823,8 +832,10 @@ Public Class FrmMetadata1
     Private Sub Audio_DiskNumber1_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Audio_Disk1_TextBox.TextChanged
         ' Same rule as the track pair, so disk 1 of 2 is stored as "1/2".
         If Audio_Disk2_TextBox.Text <> "" AndAlso Audio_Disk1_TextBox.Text <> "" Then
-            Dim number1 = Integer.Parse(ToDBC(Audio_Disk1_TextBox.Text))
-            Dim number2 = Integer.Parse(ToDBC(Audio_Disk2_TextBox.Text))
+            Dim number1, number2 As Integer
+            If Not Integer.TryParse(ToDBC(Audio_Disk1_TextBox.Text), number1) OrElse Not Integer.TryParse(ToDBC(Audio_Disk2_TextBox.Text), number2) Then
+                Return
+            End If
 
             If ImgPreList.SelectedIndex < 0 OrElse ImgPreList.SelectedIndex >= _itemOptions.Count OrElse (Not isCan) Then
                 Return
@@ -837,8 +848,10 @@ Public Class FrmMetadata1
     End Sub
     Private Sub Auio_DiskNumber2_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Audio_Disk2_TextBox.TextChanged
         If Audio_Disk1_TextBox.Text <> "" AndAlso Audio_Disk2_TextBox.Text <> "" Then
-            Dim number1 = Integer.Parse(ToDBC(Audio_Disk1_TextBox.Text))
-            Dim number2 = Integer.Parse(ToDBC(Audio_Disk2_TextBox.Text))
+            Dim number1, number2 As Integer
+            If Not Integer.TryParse(ToDBC(Audio_Disk1_TextBox.Text), number1) OrElse Not Integer.TryParse(ToDBC(Audio_Disk2_TextBox.Text), number2) Then
+                Return
+            End If
 
             If ImgPreList.SelectedIndex < 0 OrElse ImgPreList.SelectedIndex >= _itemOptions.Count OrElse (Not isCan) Then
                 Return
@@ -853,7 +866,7 @@ Public Class FrmMetadata1
 
 #Region "视频属性面板"
     Private Sub Video_Show_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Video_Show_TextBox.TextChanged
-        If ImgPreList.SelectedIndex < 0 OrElse ImgPreList.SelectedIndex >= _itemOptions.Count AndAlso (Not isCan) Then
+        If ImgPreList.SelectedIndex < 0 OrElse ImgPreList.SelectedIndex >= _itemOptions.Count OrElse (Not isCan) Then
             Return
         End If
         Dim stepmetaInfomation = _itemOptions(ImgPreList.SelectedIndex)
@@ -863,7 +876,7 @@ Public Class FrmMetadata1
     End Sub
 
     Private Sub Video_EpisodeID_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Video_EpisodeID_TextBox.TextChanged
-        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) OrElse Not isCan Then
+        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) AndAlso isCan Then
         Else
             Return
         End If
@@ -874,7 +887,7 @@ Public Class FrmMetadata1
     End Sub
 
     Private Sub Video_SeasonNumber_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Video_SeasonNumber_TextBox.TextChanged
-        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) OrElse Not isCan Then
+        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) AndAlso isCan Then
         Else
             Return
         End If
@@ -885,7 +898,7 @@ Public Class FrmMetadata1
     End Sub
 
     Private Sub Video_Episodenumber_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Video_EpisodeName_TextBox.TextChanged
-        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) OrElse Not isCan Then
+        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) AndAlso isCan Then
         Else
             Return
         End If
@@ -896,7 +909,7 @@ Public Class FrmMetadata1
     End Sub
 
     Private Sub Video_Description_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Video_Description_TextBox.TextChanged
-        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) OrElse Not isCan Then
+        If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) AndAlso isCan Then
         Else
             Return
         End If
