@@ -86,6 +86,7 @@ Public Class FrmSplit
             While g.MeasureString(str.Substring(0, (str.Length - i)), Me.LabTitle.Font).Width > 130.0F
                 i += 1
             End While
+            g.Dispose()
 
             Me.LabTitle.Text = str.Substring(0, (str.Length - i)) & (If(i > 0, "..", ""))
             If _splitOption(Me.ImgPList.SelectedIndex).SplitByTime = 0 Then
@@ -154,7 +155,8 @@ Public Class FrmSplit
             _splitOption(Me.ImgPList.SelectedIndex) = New SplitOption(_splitOption(Me.ImgPList.SelectedIndex).SplitByTime, 0)
         Else
             If IsNum(Me.Txt_splitByNum.Text) Then
-                Dim num As Integer = Convert.ToInt32(Me.Txt_splitByNum.Text)
+                Dim num As Integer = 0
+                If Not Integer.TryParse(Me.Txt_splitByNum.Text, num) Then num = 0
                 ' Allows at most one part per whole second of video: a 90-second video accepts 1
                 ' to 90 parts.
                 If num > 0 AndAlso num <= _timeLength / 1000000 Then
@@ -191,7 +193,8 @@ Public Class FrmSplit
             _splitOption(Me.ImgPList.SelectedIndex) = New SplitOption(0, _splitOption(Me.ImgPList.SelectedIndex).SplitByNumber)
         Else
             If IsNum(Me.Txt_splitByTime.Text) Then
-                Dim time As Integer = Convert.ToInt32(Me.Txt_splitByTime.Text)
+                Dim time As Integer = 0
+                If Not Integer.TryParse(Me.Txt_splitByTime.Text, time) Then time = 0
                 If time > 0 Then
                     If CLng(time) * 60 * 1000000 <= _timeLength Then
                         _splitOption(Me.ImgPList.SelectedIndex) = New SplitOption(time, 0)
