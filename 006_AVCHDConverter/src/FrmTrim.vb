@@ -229,11 +229,11 @@ Public Class FrmTrim
 
 	End Function
 	Private Sub Btn_DelClip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_DelClip.Click
-		' The last remaining segment is never deleted. It is reset to the file's MediaStartPos and
-		' MediaEndPos instead.
+		' The last remaining segment is never deleted. It is reset to cover the whole media, from
+		' 0 to MediaLength, instead.
 		If TrimItemsListView.Count = 1 Then
-			Dim startTime As Long = _items(ImgPList.SelectedIndex).ItemConfigInfo.MediaItemInfo.MediaStartPos
-			Dim endTime As Long = _items(ImgPList.SelectedIndex).ItemConfigInfo.MediaItemInfo.MediaEndPos
+			Dim startTime As Long = 0
+			Dim endTime As Long = TrimItemsListView.MediaLength
 			SetTimespan(startTime, endTime)
 
 		ElseIf TrimItemsListView.Count > 1 Then
@@ -274,6 +274,7 @@ Public Class FrmTrim
 			Do While g.MeasureString(Me.Lab_Title.Text.Substring(0, Me.Lab_Title.Text.Length - takeIdx), Me.Lab_Title.Font).Width > 130
 				takeIdx += 1
 			Loop
+			g.Dispose()
 			Me.Lab_Title.Text = Me.Lab_Title.Text.Substring(0, Me.Lab_Title.Text.Length - takeIdx) & If(takeIdx > 0, "..", "")
 		End If
 	End Sub
@@ -320,10 +321,10 @@ Public Class FrmTrim
 
 			tif.IsMerge = itm.IsMerge
 			Dim ti As TrimInfo = tif
-			' A file with no timespans gets one covering 0 to MediaEndPos. This is added to the
-			' caller's item too.
+			' A file with no timespans gets one covering the whole media, from 0 to its length. This
+			' is added to the caller's item too.
 			If itm.MediaTimespans.Count = 0 Then
-				Dim v As New VideoTimespan(0, itm.ItemConfigInfo.MediaItemInfo.MediaEndPos, itm.VideoOutName & "_segment01")
+				Dim v As New VideoTimespan(0, itm.ItemConfigInfo.MediaItemInfo.MediaEndPos - itm.ItemConfigInfo.MediaItemInfo.MediaStartPos, itm.VideoOutName & "_segment01")
 				itm.MediaTimespans.Add(v)
 			End If
 			' ItemTimespans is a separate list, so adding or replacing entries here leaves
@@ -377,10 +378,11 @@ Public Class FrmTrim
 	End Sub
 	Private Sub Btn_MoveEndTime_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Btn_MoveEndTime.MouseUp, Btn_MoveStartTime.MouseUp
 		_isMouseDownSetTimeBtn = False
-		If VideoPlay.VideoPlayer.PlayState = VideoPlay.PlayerState.IsPlaying Then
-			' This seeks to the dragged time as computed, before any clamping in SetTimespan, and
-			' only while playing.
-			VideoPlay.VideoPlayer.SetPlayTime(Me._lastTimeForDrag)
+		If VideoPlay.VideoPlayer.PlayState = VideoPlay.PlayerState.IsPlaying AndAlso TrimItemsListView.SelectedIndex <> -1 Then
+			' This seeks to the released marker's stored time, after any clamping in SetTimespan,
+			' and only while playing.
+			Dim span As VideoTimespan = Me._trimInfo(Me.ImgPList.SelectedIndex).ItemTimespans(TrimItemsListView.SelectedIndex)
+			VideoPlay.VideoPlayer.SetPlayTime(If(sender Is Btn_MoveStartTime, span.StartTime, span.EndTime))
 		End If
 	End Sub
 
@@ -580,8 +582,10 @@ Public Class FrmTrim
 			' The start marker's right edge and the end marker's left edge sit at their times
 			' along the bar. For example, time 50 of MaxValue 100 on a 134 px bar gives 67 px,
 			' plus the bar's X and ElementOffset_X.
-			Btn_MoveStartTime.Left = CInt(Fix(play_Bar.ProgressWidth * trimData.ItemTimespans(idx).StartTime / play_Bar.MaxValue)) + play_Bar.Location.X + play_Bar.ElementOffset_X - Me.Btn_MoveStartTime.Width
-			Btn_MoveEndTime.Left = CInt(Fix(play_Bar.ProgressWidth * trimData.ItemTimespans(idx).EndTime / play_Bar.MaxValue)) + play_Bar.Location.X + play_Bar.ElementOffset_X
+			If play_Bar.MaxValue > 0 Then
+				Btn_MoveStartTime.Left = CInt(Fix(play_Bar.ProgressWidth * trimData.ItemTimespans(idx).StartTime / play_Bar.MaxValue)) + play_Bar.Location.X + play_Bar.ElementOffset_X - Me.Btn_MoveStartTime.Width
+				Btn_MoveEndTime.Left = CInt(Fix(play_Bar.ProgressWidth * trimData.ItemTimespans(idx).EndTime / play_Bar.MaxValue)) + play_Bar.Location.X + play_Bar.ElementOffset_X
+			End If
 			TrimItemsListView.Invalidate()
 			TrimItemsListView.SelectedItem.StartTime = _trimInfo(ImgPList.SelectedIndex).ItemTimespans(idx).StartTime
 			TrimItemsListView.SelectedItem.EndTime = _trimInfo(ImgPList.SelectedIndex).ItemTimespans(idx).EndTime
