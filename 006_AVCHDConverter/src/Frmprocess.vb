@@ -55,6 +55,7 @@ Public Class FrmProcess
         gp.AddPolygon(myPolygonPoints)
         ' The region is built once from the current size, so a later resize keeps the old outline.
         Me.Region = New Region(gp)
+        gp.Dispose()
 
     End Sub
 
