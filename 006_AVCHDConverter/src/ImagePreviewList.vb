@@ -116,12 +116,15 @@ Public Class ImagePreviewList
         End If
         If Pan_ShowPic.Width <= Pan_ImageBorder.Width Then
             Pic_Roll.Visible = False
+            Pic_Roll.Left = Pan_ImageBorder.Left
+            Pan_ShowPic.Left = 0
         Else
             ' Strip pixels per scroll-bar pixel: hidden strip width divided by the bar's travel.
             ' For a 347 px border, a 101 px bar and a 593 px strip, (593 - 347) / (347 - 101) =
             ' 1.0. This is recalculated only while the bar is shown.
             rollProportion = (Pan_ShowPic.Width - Pan_ImageBorder.Width) / (Pan_ImageBorder.Width - Pic_Roll.Width)
             Pic_Roll.Visible = True
+            Pan_ShowPic.Left = -Convert.ToInt32((Pic_Roll.Left - Pan_ImageBorder.Left) * rollProportion)
         End If
     End Sub
 #End Region
@@ -154,8 +157,14 @@ Public Class ImagePreviewList
             If pb IsNot Nothing Then
                 Dim listindex As Integer = _imageList.IndexOf(pb)
                 Btn_Delete.Parent = Nothing
+                If Pic_BorderBox.Parent Is pb Then Pic_BorderBox.Parent = Nothing
                 Pan_ShowPic.Controls.Remove(pb)
                 _imageList.Remove(pb)
+                If Not pb.Image Is TaskView.ListItemsThumbnailVideo AndAlso
+                   Not pb.Image Is TaskView.ListItemsThumbnailAudio Then
+
+                    pb.Image.Dispose()
+                End If
                 pb.Dispose()
                 ' This shifts every later item left by one slot. When the list is now empty the
                 ' loop body never runs, so _imageList(0) is not read.
