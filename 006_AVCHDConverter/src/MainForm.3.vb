@@ -201,6 +201,7 @@ Partial Public Class MainForm
         frmCustomized.ShowDialog()
 
         If frmCustomized.DialogResult <> System.Windows.Forms.DialogResult.OK Then
+            frmCustomized.Dispose()
             Exit Sub
         End If
 
@@ -350,11 +351,16 @@ Partial Public Class MainForm
         Dim pImagePathOut As IntPtr = System.Runtime.InteropServices.Marshal.StringToHGlobalUni(imagePathOut)
         ' The frame is taken 1000000 units past MediaStartPos. The path is returned only when the
         ' call reports 0; any other result gives Nothing.
-        If EncoderDLL.GetMediaInfoImg(pFileName, pImagePathOut, pImage, item.ItemConfigInfo.MediaItemInfo.MediaStartPos + 1000000L) = 0 Then
-            Return imagePathOut
-        Else
-            Return Nothing
-        End If
+        Try
+            If EncoderDLL.GetMediaInfoImg(pFileName, pImagePathOut, pImage, item.ItemConfigInfo.MediaItemInfo.MediaStartPos + 1000000L) = 0 Then
+                Return imagePathOut
+            Else
+                Return Nothing
+            End If
+        Finally
+            System.Runtime.InteropServices.Marshal.FreeHGlobal(pFileName)
+            System.Runtime.InteropServices.Marshal.FreeHGlobal(pImagePathOut)
+        End Try
     End Function
 
     ''' <summary>
