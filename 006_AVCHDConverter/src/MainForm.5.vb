@@ -33,12 +33,23 @@ Partial Public Class MainForm
     End Function
     ''' <summary>
     ''' Path.GetExtension gives "" for a name with no extension, so Length &gt; 2 needs a dot
-    ''' plus at least two characters (".ts" passes). The match is a substring search in the
+    ''' plus at least two characters (".ts" passes). The match is against the patterns in the
     ''' dialog's filter text, so it depends on the Filter that MainForm_Load assigns.
     ''' </summary>
     Private Function IsContains(ByVal item As String) As Boolean
         Dim extName As String = System.IO.Path.GetExtension(item)
-        Return extName.Length > 2 AndAlso OpenVideoDialog.Filter.Contains(extName.ToLower())
+        If extName.Length <= 2 Then
+            Return False
+        End If
+        Dim parts() As String = OpenVideoDialog.Filter.Split("|"c)
+        For i As Integer = 1 To parts.Length - 1 Step 2
+            For Each pattern As String In parts(i).Split(";"c)
+                If String.Equals(pattern.Trim(), "*" & extName, StringComparison.OrdinalIgnoreCase) Then
+                    Return True
+                End If
+            Next
+        Next
+        Return False
     End Function
 #End Region
 
@@ -90,8 +101,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Answering No cancels every close, including the Me.Close() in MainForm_Load after a
-        ' skin failure.
+        ' Answering No cancels every close. MainForm_Load removes this handler before its
+        ' Me.Close() after a skin failure.
         If Not ShowMessage.MsgBox.Show("Information", "Do you want to quit the program?", ShowMessage.MsgBtn.YesNo, ShowMessage.MsgPicBox.Error, False) Then
             e.Cancel = True
         End If
@@ -111,7 +122,9 @@ Partial Public Class MainForm
         ' MainImage.
         If Not FormStyleFunc.LoadSkinInfo(Me) Then
             MessageBox.Show("Configuration file might be missing, please re-download the lateset installer file.", "Information")
+            RemoveHandler Me.FormClosing, AddressOf MainForm_FormClosing
             Me.Close()
+            Return
         End If
 
         FormStyleFunc.SetRgn(Me.MainImage)
@@ -260,13 +273,14 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub OutPahtTextLab_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_OutputFilePath.TextChanged
         Dim str As String = txt_OutputFilePath.Text
-        Dim gra As Graphics = Me.CreateGraphics()
+        Using gra As Graphics = Me.CreateGraphics()
 
-        While gra.MeasureString(str, txt_OutputFilePath.Font).Width + 20 >= txt_OutputFilePath.Width
-            ' Each pass removes 5 characters and adds "...", a net loss of 2. For example, 40
-            ' characters become 38.
-            str = str.Remove(str.Length - 5) & "..."
-        End While
+            While gra.MeasureString(str, txt_OutputFilePath.Font).Width + 20 >= txt_OutputFilePath.Width
+                ' Each pass removes 5 characters and adds "...", a net loss of 2. For example, 40
+                ' characters become 38.
+                str = str.Remove(str.Length - 5) & "..."
+            End While
+        End Using
         ' The label's Text now holds the shortened form, not the full path.
         txt_OutputFilePath.Text = str
     End Sub
