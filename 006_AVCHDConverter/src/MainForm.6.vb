@@ -93,10 +93,8 @@ Partial Public Class MainForm
                             Dim trimItem As New TaskViewItem
                             Dim mImfo As MediaItem = TaskView.ItemsList(i).ItemConfigInfo.MediaItemInfo
                             CopyAudioStreams(TaskView.ItemsList(i).ItemConfigInfo.MediaItemInfo.Info, mImfo.Info)
-                            ' The new start is an offset from the parent's start, while the end is
-                            ' taken as given. A parent starting at 10 with a span starting at 5
-                            ' gives 15.
-                            mImfo.MediaStartPos += trimInfos(i - count).ItemTimespans(j).StartTime
+                            ' The new start and end are both taken from the span as given.
+                            mImfo.MediaStartPos = trimInfos(i - count).ItemTimespans(j).StartTime
                             mImfo.MediaEndPos = trimInfos(i - count).ItemTimespans(j).EndTime
 
                             trimItem.ItemConfigInfo.MediaItemInfo = mImfo
@@ -165,7 +163,9 @@ Partial Public Class MainForm
                         k += 1
                     End While
 
-                    specificSelectedItem.Selected = True
+                    If specificSelectedItem IsNot Nothing Then
+                        specificSelectedItem.Selected = True
+                    End If
 
                     ' A sub-item is selected only when its parent is selected and specificIndex is
                     ' within the remaining sub-items.
@@ -248,6 +248,7 @@ Partial Public Class MainForm
                     Size = gFileName.MeasureString(strFileName, Lab_FileName.Font).Width
                     oldIndex += 1
                 End While
+                gFileName.Dispose()
                 Lab_FileName.Text = strFileName
 
             Case CType(VideoPlay.PlayerState.IsPausing, Integer)
@@ -494,8 +495,8 @@ Partial Public Class MainForm
             rect = Screen.GetWorkingArea(Me)
             ' Shifting right by 1 halves the difference, which centers the form in the working
             ' area's width and height.
-            Me.Left = (rect.Width - Me.Width) >> 1
-            Me.Top = (rect.Height - Me.Height) >> 1
+            Me.Left = rect.Left + ((rect.Width - Me.Width) >> 1)
+            Me.Top = rect.Top + ((rect.Height - Me.Height) >> 1)
 
         Catch ex As Exception
             LogManager.WriteLineError("Failed to set main form location, error:" & vbLf & ex.Message)
@@ -526,10 +527,11 @@ Partial Public Class MainForm
 
 #Region "settings btn click"
     Private Sub Btn_Option_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Option.Click
-        Dim config As New FrmSetting(TaskView.SelectedItem)
-        If config.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            LastConvertOptionChanged()
-        End If
+        Using config As New FrmSetting(TaskView.SelectedItem)
+            If config.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                LastConvertOptionChanged()
+            End If
+        End Using
     End Sub
 #End Region
 
