@@ -11,8 +11,12 @@ Public Class MsgBoxQuXiao
 
         With frm
             ' Blocks until the window closes, so MsgResult holds the user's choice when read.
-            .ShowDialog()
-            Return .MsgResult
+            Try
+                .ShowDialog()
+                Return .MsgResult
+            Finally
+                frm.Dispose()
+            End Try
         End With
     End Function
 End Class
