@@ -322,13 +322,16 @@ Public Class ShowMessage
     End Sub
 
     Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs )
-        Dim region As New Region((MyBase.ClientRectangle))
+        Using region As New Region((MyBase.ClientRectangle))
         ' Only the strip not covered by the three panels is filled with BackColor. This avoids
         ' painting a solid background under the transparent panels.
         region.Exclude(New System.Drawing.Rectangle(Me.Pan_Mid.Location, Me.Pan_Mid.ClientRectangle.Size))
         region.Exclude(New System.Drawing.Rectangle(Me.Pan_Top.Location, Me.Pan_Top.ClientRectangle.Size))
         region.Exclude(New System.Drawing.Rectangle(Me.Pan_Buttom.Location, Me.Pan_Buttom.ClientRectangle.Size))
-        e.Graphics.FillRegion(New SolidBrush(Me.BackColor), region)
+        Using brush As New SolidBrush(Me.BackColor)
+            e.Graphics.FillRegion(brush, region)
+        End Using
+        End Using
     End Sub
 
     Private Sub Btn_Open_Click(sender As Object, e As EventArgs) Handles Btn_Open.Click
@@ -525,7 +528,7 @@ Public Class ShowMessage
         ''' and False for No, Cancel, Exit or Escape.
         ''' </summary>
         Public Shared Function Show(ByVal MessageTitle As String, ByVal MessageBody As String, ByVal sType As MsgBtn, ByVal pbType As MsgPicBox, Optional ByVal isShowCheckBox As Boolean = False) As Boolean
-            Dim dialog As New ShowMessage()
+            Using dialog As New ShowMessage()
             dialog.ShowCheckBox = isShowCheckBox
             dialog.MessageTitle = MessageTitle
             dialog.MessageBody = MessageBody
@@ -535,6 +538,7 @@ Public Class ShowMessage
             dialog.TopMost = True
             dialog.ShowDialog()
             Return dialog.isYES
+            End Using
         End Function
     End Class
 End Class
