@@ -321,7 +321,10 @@ Public Class TaskViewItem
         leftRightBackImageGraphics.Dispose()
         leftRightBackImage.Dispose()
         g2.Dispose()
+        bgBrush.Dispose()
         centerBMP.Dispose()
+        operationPanelBackImageGraphic.Dispose()
+        operationPanelBackImage.Dispose()
         bgImageGraphic.Dispose()
         Return bgImage
     End Function
@@ -341,7 +344,7 @@ Public Class TaskViewItem
             outFileName = outPath & fileName & "(" & i & ")" & extName
             i += 1
         End While
-        Return newName
+        Return outFileName
     End Function
 
     ''' <summary>
@@ -355,7 +358,13 @@ Public Class TaskViewItem
 		Try
 			Dim ext As String = pi.ExtName
 			ext = VideoPlay.TrimString(ext, System.Text.Encoding.Unicode.GetByteCount(ext))
-			Dim flag As Integer = EncoderDLL.CheckFile(Marshal.StringToHGlobalAnsi(pi.ExtName))
+			Dim extPtr As IntPtr = Marshal.StringToHGlobalAnsi(pi.ExtName)
+			Dim flag As Integer
+			Try
+				flag = EncoderDLL.CheckFile(extPtr)
+			Finally
+				Marshal.FreeHGlobal(extPtr)
+			End Try
 
 			If IsShowMetaBtn Then
 				' A zero result from CheckFile means this output extension supports metadata
@@ -756,7 +765,9 @@ Public Class TaskViewItem
 			Txt_OutName.Visible = True
 			Txt_OutName.Focus()
 			Txt_OutName.SelectAll()
-			SetHook()
+			If _hMouseHook <= 0 Then
+				SetHook()
+			End If
 		End If
     End Sub
 	''' <summary>
@@ -786,6 +797,7 @@ Public Class TaskViewItem
 			Finally
 				If _hMouseHook <> 0 Then
 					EncoderDLL.UnhookWindowsHookEx(_hMouseHook)
+					_hMouseHook = 0
 				End If
 			End Try
         End If
@@ -846,7 +858,9 @@ Public Class TaskViewItem
 				If timerConverter IsNot Nothing Then
 					timerConverter.[Stop]()
 				End If
+				Dim oldBackImage As Image = MainImage.Image
 				MainImage.Image = GetBackImage()
+				If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
 				Exit Select
 
 			Case ConvertStates.ALLOWCONVERT
@@ -864,7 +878,9 @@ Public Class TaskViewItem
                     Btn_MediaData.Visible = False
                     ProgressBarConvert.Visible = True
                     DisplayStatusChange(False)
+                    Dim oldBackImage As Image = MainImage.Image
                     MainImage.Image = GetBackImage()
+                    If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
                 End If
                 ProgressBarConvert.Value = 0
                 labProgress.Visible = False
@@ -876,6 +892,10 @@ Public Class TaskViewItem
 				ProgressBarConvert.MaxValue = ConverterManager.GetConvertProgressMax()
 				' System.Timers.Timer raises Elapsed on a thread-pool thread, so setProgress has
 				' to marshal to the UI thread. It polls every 1200 ms.
+				If timerConverter IsNot Nothing Then
+					timerConverter.[Stop]()
+					timerConverter.Dispose()
+				End If
 				timerConverter = New System.Timers.Timer()
                 AddHandler timerConverter.Elapsed, AddressOf timerConverter_Elapsed
                 timerConverter.Interval = 1200
@@ -1034,7 +1054,9 @@ Public Class TaskViewItem
 	''' </summary>
 	Private Sub TaskViewItem_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SizeChanged
         Me.Height = MainImage.Height
+        Dim oldBackImage As Image = MainImage.Image
         MainImage.Image = GetBackImage()
+        If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
 		pan_operation.Left = Me.Width - pan_operation.Width
 	End Sub
 	''' <summary>
@@ -1093,6 +1115,9 @@ Public Class TaskViewItem
 			mouseDownGraphic.DrawImage(_convertTypeImage, (mouseDownIcon.Width - _convertTypeImage.Width) \ 2 + 1, (mouseDownIcon.Height - _convertTypeImage.Height) \ 2 + 1)
 			Btn_ConvertType.MouMouseOn = mouseOnIcon
 			Btn_ConvertType.MouMouseDown = mouseDownIcon
+			normalG.Dispose()
+			mouseOnGraphic.Dispose()
+			mouseDownGraphic.Dispose()
 		End If
 	End Sub
 	''' <summary>
@@ -1320,7 +1345,9 @@ Public Class TaskViewItem
 					If value Then
 						view.listItem_Click(Me, New MouseEventArgs(MouseButtons.Left, 0, 0, 0, 0))
 					End If
+					Dim oldBackImage As Image = MainImage.Image
 					MainImage.Image = GetBackImage()
+					If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
 				End If
 			End If
 		End Set
