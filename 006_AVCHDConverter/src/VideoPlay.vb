@@ -182,6 +182,8 @@ Public Class VideoPlay
         Dim imageFileName As IntPtr = Marshal.StringToHGlobalUni(TrimString(picFile, Encoding.Unicode.GetByteCount(picFile)))
         Dim pMetaDataInfo As IntPtr = IntPtr.Zero
         Dim ret As Integer = EncoderDLL.getMetaDataInfo(file, pMetaDataInfo, imageFileName)
+        Marshal.FreeHGlobal(file)
+        Marshal.FreeHGlobal(imageFileName)
         ' A return of 0 means success, and only then is the native structure read. Otherwise info
         ' is set to Nothing and the native code is returned.
         If ret = 0 Then
@@ -453,6 +455,7 @@ Public Class VideoPlay
                 MessageManager.LogManager.WriteLine("Play media, count=" & mediaItems.Length & ".", MessageManager.InfoType.Info)
                 _mediaItemsArrayNum = mediaItems.Length
                 Dim length As Integer = Marshal.SizeOf(GetType(MediaInfoDLL.MediaItem)) * _mediaItemsArrayNum
+                Marshal.FreeHGlobal(_pMediaItemsArray)
                 _pMediaItemsArray = Marshal.AllocHGlobal(length)
                 For i As Integer = 0 To mediaItems.Length - 1
                     Dim Item As MediaInfoDLL.MediaItem = mediaItems(i)
