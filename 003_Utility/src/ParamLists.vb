@@ -103,11 +103,10 @@ Public Class ParamLists
         Dim strAudios As String = ".aac;.ac3;.aiff;.amr;.ape;.flac;.mp3;.mp2;.wav;.mka;.ra;.ogg;.wma;.m4a;.asf;.wv;.tta;.tak;.shn;.dts;.caf;.m4b;.mpc;.mka;.qcp;.amr;.awb;.voc;.vox"
 
         ' GetExtension returns "" when there is no extension, so the length test below makes such
-        ' a file non-video. Contains is a substring test, so an extension that is a prefix of a
-        ' listed one, such as ".mp", also counts as audio.
+        ' a file non-video. Only a whole listed extension counts as audio, so ".mp" does not.
         Dim fileExt As String = IO.Path.GetExtension(fileName)
         ' 如果大于两个字符说明存在扩展名
-        Return fileExt.Length > 2 AndAlso Not strAudios.Contains(fileExt.ToLower())
+        Return fileExt.Length > 2 AndAlso Not (strAudios & ";").Contains(fileExt.ToLower() & ";")
     End Function
     ''' <summary>
     ''' length counts UTF-16 bytes, two per ordinary character. For example, "Hello" is 10 bytes, so
@@ -129,7 +128,7 @@ Public Class ParamLists
         Dim chArr As Char() = src.ToCharArray()
         Dim tmp As Byte() = Encoding.Unicode.GetBytes(chArr)
         If Encoding.Unicode.GetByteCount(src) > length Then
-            Return Encoding.Unicode.GetString(tmp, 0, length) & "..."
+            Return Encoding.Unicode.GetString(tmp, 0, length - (length Mod 2)) & "..."
         End If
         Return Encoding.Unicode.GetString(tmp)
     End Function

@@ -95,7 +95,7 @@ Public Class VideoPlay
         Else
             Const audio_type As String = ".aac;.ac3;.aiff;.amr;.ape;.flac;.mp3;.mp2;.wav;.mka;.ra;.ogg;.wma;.m4a;.asf"
             Dim extension As String = Path.GetExtension(fileName)
-            Return (extension.Length > 2) AndAlso Not audio_type.Contains(extension.ToLower)
+            Return (extension.Length > 2) AndAlso Not (audio_type & ";").Contains(extension.ToLower & ";")
         End If
     End Function
     ''' <summary>
@@ -368,7 +368,7 @@ Public Class VideoPlay
         If System.Text.Encoding.Unicode.GetByteCount(src) <= length Then
             Return (System.Text.Encoding.Unicode.GetString(arr_byte))
         Else
-            Return (System.Text.Encoding.Unicode.GetString(arr_byte, 0, length) & "...")
+            Return (System.Text.Encoding.Unicode.GetString(arr_byte, 0, length - (length Mod 2)) & "...")
 
         End If
 

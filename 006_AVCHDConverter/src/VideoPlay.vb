@@ -239,10 +239,9 @@ Public Class VideoPlay
         End If
         Dim audioSuffixStr As String = ".aac;.ac3;.aiff;.amr;.ape;.flac;.mp3;.mp2;.wav;.mka;.ra;.ogg;.wma;.m4a;.wv;.tta;.tak;.shn;.dts;.caf;.m4b;.mpc;.mka;.qcp;.amr;.awb;.voc;.vox;.m4r"
         Dim str As String = Path.GetExtension(fileName)
-        ' An extension of two characters or fewer, including none, counts as audio. Matching is a
-        ' substring test on the list, so ".mp" is found inside ".mp3" and is also treated as
-        ' audio. A null or empty name counts as video.
-        If str.Length <= 2 OrElse audioSuffixStr.Contains(str.ToLower) Then
+        ' An extension of two characters or fewer, including none, counts as audio, and so does a
+        ' whole listed extension; ".mp" is not one. A null or empty name counts as video.
+        If str.Length <= 2 OrElse (audioSuffixStr & ";").Contains(str.ToLower & ";") Then
             Return False
         Else
             Return True
@@ -573,9 +572,9 @@ Public Class VideoPlay
         arybyte = Encoding.Unicode.GetBytes(charstring)
         ' Callers pass the string's own UTF-16 byte count, so the text comes back unchanged. A
         ' smaller length keeps that many bytes and adds "...", e.g. "abcdef" with 6 gives
-        ' "abc...". The length must be even, or a character is split.
+        ' "abc...". An odd length keeps one byte less, so no character is split.
         If Encoding.Unicode.GetByteCount(src) > length Then
-            Return (Encoding.Unicode.GetString(arybyte, 0, length) & "...")
+            Return (Encoding.Unicode.GetString(arybyte, 0, length - (length Mod 2)) & "...")
         End If
         Return Encoding.Unicode.GetString(arybyte)
     End Function
