@@ -29,6 +29,7 @@ Public Partial Class FrmMetadata
     ''' </summary>
     Private Shared ECM_FIRST As UInteger = 5376
     Private Shared EM_SETCUEBANNER As UInteger = ECM_FIRST + 1
+    Private Shared CB_SETCUEBANNER As UInteger = &H1703UI
 
 #End Region
 
@@ -170,9 +171,11 @@ Public Partial Class FrmMetadata
         If isCorrect Then
             ' Parsing only validates; the stored value is the raw text. Full-width digits are
             ' narrowed first, and text that is not a valid Int32, such as one above 2147483647,
-            ' throws here before anything is stored.
-            Dim v As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Disk1.Text))
-            Dim v2 As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Disk2.Text))
+            ' returns here before anything is stored.
+            Dim v, v2 As Integer
+            If Not Int32.TryParse(ToDBC(Me.Txt_Audio_Disk1.Text), v) OrElse Not Int32.TryParse(ToDBC(Me.Txt_Audio_Disk2.Text), v2) Then
+                Return
+            End If
 
             If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
                 Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
@@ -259,7 +262,9 @@ Public Partial Class FrmMetadata
         End If
 
         If filePath <> "" Then
-            Me.Pic_Audio.Image = VideoPlay.ThumbAsJPG(Image.FromFile(filePath), Me.Pic_Audio.Width, Me.Pic_Audio.Height, False)
+            Using sourceImage As Image = Image.FromFile(filePath)
+                Me.Pic_Audio.Image = VideoPlay.ThumbAsJPG(sourceImage, Me.Pic_Audio.Width, Me.Pic_Audio.Height, False)
+            End Using
 
             ' Unlike the click path, this store does not depend on isCan.
             If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count Then
@@ -344,8 +349,10 @@ Public Partial Class FrmMetadata
         End If
 
         If isCorrect Then
-            Dim v As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Truck1.Text))
-            Dim v2 As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Truck2.Text))
+            Dim v, v2 As Integer
+            If Not Int32.TryParse(ToDBC(Me.Txt_Audio_Truck1.Text), v) OrElse Not Int32.TryParse(ToDBC(Me.Txt_Audio_Truck2.Text), v2) Then
+                Return
+            End If
 
             If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
                 Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
@@ -367,8 +374,10 @@ Public Partial Class FrmMetadata
         End If
 
         If isCorrect Then
-            Dim v As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Truck1.Text))
-            Dim v2 As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Truck2.Text))
+            Dim v, v2 As Integer
+            If Not Int32.TryParse(ToDBC(Me.Txt_Audio_Truck1.Text), v) OrElse Not Int32.TryParse(ToDBC(Me.Txt_Audio_Truck2.Text), v2) Then
+                Return
+            End If
 
             If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
                 Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
@@ -398,8 +407,10 @@ Public Partial Class FrmMetadata
         End If
 
         If isCorrect Then
-            Dim v As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Disk1.Text))
-            Dim v2 As Integer = Int32.Parse(ToDBC(Me.Txt_Audio_Disk2.Text))
+            Dim v, v2 As Integer
+            If Not Int32.TryParse(ToDBC(Me.Txt_Audio_Disk1.Text), v) OrElse Not Int32.TryParse(ToDBC(Me.Txt_Audio_Disk2.Text), v2) Then
+                Return
+            End If
 
             If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
                 Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
@@ -476,16 +487,16 @@ Public Partial Class FrmMetadata
         Me.Txt_Audio_Artist.Text = data.Arist
         Dim strGenreType As String = If(data.Genre Is Nothing, MediaInfoDLL.GenreType(0), data.Genre)
 
-        ' Shows the genre as cue text in the combo's edit field. wParam 1 keeps the cue visible
-        ' while the control has focus.
-        SendMessage(New HandleRef(Me.Cmb_Audio_Gener, Me.Cmb_Audio_Gener.Handle), EM_SETCUEBANNER, New IntPtr(1), strGenreType)
+        ' Shows the genre as cue text in the combo's edit field. The combo box takes its own cue
+        ' banner message, whose wParam is unused and must be zero.
+        SendMessage(New HandleRef(Me.Cmb_Audio_Gener, Me.Cmb_Audio_Gener.Handle), CB_SETCUEBANNER, IntPtr.Zero, strGenreType)
         Me.Cmb_Audio_Gener.Text = strGenreType
 
         Me.Txt_Audio_Composer.Text = data.Composer
         Me.Txt_Audio_Album.Text = data.Album
         Me.Txt_Audio_Album_Arist.Text = data.Album_Artist
 
-        If data.ImagePath Is Nothing Then
+        If String.IsNullOrEmpty(data.ImagePath) Then
             Me.Pic_Video.Image = Me.Pic_Temp.Image
             Me.Pic_Audio.Image = Me.Pic_Video.Image
         Else
@@ -859,6 +870,7 @@ Public Partial Class FrmMetadata
                 End If
 
                 Me.Pic_Audio.Image = VideoPlay.ThumbAsJPG(imageItem, Me.Pic_Video.Width, Me.Pic_Video.Height, False)
+                imageItem.Dispose()
                 Me.Pic_Video.Image = Me.Pic_Audio.Image
             End If
         Else
@@ -961,6 +973,7 @@ Public Partial Class FrmMetadata
             Dim imageItem As Image = Image.FromFile(filePath)
             Me.Pic_Audio.Image = Nothing
             Me.Pic_Video.Image = VideoPlay.ThumbAsJPG(imageItem, Me.Pic_Audio.Width, Me.Pic_Audio.Height, False)
+            imageItem.Dispose()
             Me.Pic_Audio.Image = Me.Pic_Video.Image
 
         End If
