@@ -522,6 +522,7 @@ Partial Public Class FrmEditVideo
             While (g.MeasureString(newTitle.Substring(0, newTitle.Length - i), LabTitle.Font).Width > 130)
                 i += 1
             End While
+            g.Dispose()
             Me.LabTitle.Text = newTitle.Substring(0, newTitle.Length - i) + If(i > 0, "..", "")
         End If
 
