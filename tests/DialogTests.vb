@@ -242,6 +242,8 @@ Public Class DialogTests
         WhenShown(dialog, Sub()
                               shownTitle = Ctl(dialog, "Txt_Audio_Title").Text
                               Ctl(dialog, "Txt_Audio_Title").Text = "New"
+                              ' Too many digits for a number: the track is left as it was.
+                              Ctl(dialog, "Txt_Audio_Truck2").Text = "99999999999"
                               Click(dialog, "Btn_OK")
                           End Sub)
         Assert.Equal(DialogResult.OK, dialog.ShowDialog(New List(Of TaskViewItem) From {item}, False))

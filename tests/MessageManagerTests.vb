@@ -10,6 +10,8 @@ Public Class MessageManagerTests
         Assert.True(p.ContainsKey("debug"))
         Assert.Null(p("debug"))
         Assert.Equal("x", p("o"))
+        ' A repeated switch loses none of the arguments after it.
+        Assert.Equal("a.txt", ArgvManager.GetParameters({"-debug", "-debug", "-o", "a.txt"})("o"))
     End Sub
 
     <Fact>

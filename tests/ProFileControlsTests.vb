@@ -82,7 +82,8 @@ Public Class ProFileControlsTests
         Dim pm = LoadCatalogue()
         Dim box As ProfileBox = PickerOf(pm)
         pm.Show(New Point(10, 10), 101)
-        box.Controls("Txt_search").Text = "mkv"
+        ' The double space makes no empty keyword, which every title would hold.
+        box.Controls("Txt_search").Text = "mkv  hd"
         ' The search runs once the text has rested for the box's timer (600 ms).
         Dim deadline As Date = Date.Now.AddSeconds(5)
         While ShownItems(box).Any(Function(i) i.ID <> 201) AndAlso Date.Now < deadline

@@ -104,7 +104,10 @@ Public Class QueueTests
         WithMainForm(Sub(form, messages)
                          Dim text As String = Path.Combine(Dir, "drop.txt")
                          File.WriteAllText(text, "not a video")
-                         Dim data As New DataObject(DataFormats.FileDrop, New String() {text, Clip("three.mp4")})
+                         ' ".mp" is only part of a listed type.
+                         Dim part As String = Path.Combine(Dir, "drop.mp")
+                         File.WriteAllText(part, "not a video")
+                         Dim data As New DataObject(DataFormats.FileDrop, New String() {text, part, Clip("three.mp4")})
                          Dim drop As New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
                          GetType(MainForm).GetMethod("TView_DragDrop", Flags).Invoke(form, New Object() {form.TaskView, drop})
 
