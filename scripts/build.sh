@@ -17,7 +17,7 @@ if [ -n "$need" ]; then
 fi
 if [ -f stubs/Makefile ]; then make -s -C stubs; fi
 dotnet build AVCHDConverter.sln -nologo -v q -clp:ErrorsOnly
-for out in 006_AVCHDConverter/src/bin/Debug tests/bin/Debug; do
+for out in AVCHDConverter/src/bin/Debug tests/bin/Debug; do
   # -u: a running copy of the program keeps its libraries (rewriting one it has loaded crashes it).
   if [ -d "$out" ] && [ -d stubs/lib ]; then cp -u stubs/lib/*.so "$out"/; fi
 done

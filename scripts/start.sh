@@ -4,8 +4,8 @@
 set -e
 cd "$(dirname "$0")/.."
 bash scripts/build.sh
-exe=006_AVCHDConverter/src/bin/Debug/AVCHDConverter.exe
-if [ ! -f "$exe" ]; then echo "006_AVCHDConverter is not built yet (see README)"; exit 1; fi
+exe=AVCHDConverter/src/bin/Debug/AVCHDConverter.exe
+if [ ! -f "$exe" ]; then echo "AVCHDConverter is not built yet (see README)"; exit 1; fi
 export MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/lib/libwinpath.so" PATH="$PWD/stubs/bin:$PATH"
 cd "$(dirname "$exe")"
 # Mono names every other Mono program after the runtime's file, so the program's check for a copy

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' 003's disc burning (Utility.BurnCD) on the stand-in recorder R: of stubs/BurnCD.
+''' Utility's disc burning (Utility.BurnCD) on the stand-in recorder R: of stubs/BurnCD.
 ''' </summary>
 Public Class BurnTests
 

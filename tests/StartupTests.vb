@@ -4,7 +4,7 @@ Imports Utility
 Imports Xunit
 
 ''' <summary>
-''' Start-up of 006: the user's settings, the licence state, the language texts the forms take, and
+''' Start-up of the program: the user's settings, the licence state, the language texts the forms take, and
 ''' the update check's version rule.
 ''' </summary>
 <Collection("WinForms")>

@@ -1,5 +1,5 @@
 ' Stand-in for the BurnCD disc-recorder library, which can't be had here: it holds only the members
-' 003_Utility/src/BurnCD.vb calls. It presents one recorder, R:, with a blank writable disc; a burn
+' Utility/src/BurnCD.vb calls. It presents one recorder, R:, with a blank writable disc; a burn
 ' goes through the folder's files, hands the progress (percent) to the update callback, stops when
 ' told to, and writes nothing.
 

@@ -3,8 +3,8 @@
  * the preview renderer (it draws nothing). Messages go out through libuser32.so's PostMessage.
  *
  * Layouts (#pragma pack(1), 64-bit Mono: IntPtr 8, Long int64, Integer int32; ByValTStr of an
- * Ansi structure = UTF-8 bytes, of a Unicode structure = UTF-16 units) follow 006 MediaInfoDll.vb
- * and 003 MediaInfo.vb, which agree: MediaInfo = DECODER_INFO (12920 bytes), AudioStremInfo (124),
+ * Ansi structure = UTF-8 bytes, of a Unicode structure = UTF-16 units) follow AVCHDConverter's MediaInfoDll.vb
+ * and Utility's MediaInfo.vb, which agree: MediaInfo = DECODER_INFO (12920 bytes), AudioStremInfo (124),
  * MediaItem (18352), ConvertOption (1648), MetaDataInfos (262404).
  * Path arguments passed as IntPtr may be UTF-16 (Marshal.StringToHGlobalUni) or UTF-8/ANSI; both
  * are taken, and '\' becomes '/'. Times are microseconds.

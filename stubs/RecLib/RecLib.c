@@ -1,6 +1,6 @@
 /* libRecLib.so: stand-in for the disc recorder library RecLib.dll. A device can't be had here: it
  * presents one recorder, ready, holding a blank writable disc. Only the two functions the program
- * calls (003 Interface.JudgeDisc) exist; 1 means ready / success. */
+ * calls (Utility's Interface.JudgeDisc) exist; 1 means ready / success. */
 int Rec_IsDeviceReady(void) { return 1; }
 int Rec_GetDiscInfoEx(int *isBlank, int *isWriteable, int *discType, unsigned long long *remain)
 {

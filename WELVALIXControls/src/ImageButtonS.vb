@@ -403,7 +403,7 @@ Public Class ImageButtonS
 End Class
 
 ''' <summary>
-''' The name 006's designers give ImageButtonS: the same class (its nested ImageType included).
+''' The name AVCHDConverter's designers give ImageButtonS: the same class (its nested ImageType included).
 ''' </summary>
 Public Class WELVALIXImageButton
     Inherits ImageButtonS

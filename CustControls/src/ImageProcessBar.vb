@@ -463,7 +463,7 @@ Partial Public Class ImageProcessBar
     End Sub
 
     ''' <summary>
-    ''' Centres the knob on the end of the filled part, as in 005's PlayProgressBar. With
+    ''' Centres the knob on the end of the filled part, as in WELVALIXControls' PlayProgressBar. With
     ''' ProgressWidth 86, ValueTemp 50, MaxValue 100, offset 7 and a 14-wide image: 43 + 7 - 7 = 43.
     ''' With no image the knob is a Height x Height square.
     ''' </summary>

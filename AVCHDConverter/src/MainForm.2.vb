@@ -182,7 +182,7 @@ Partial Public Class MainForm
         mediaItem.CropH = info.m_Height
         mediaItem.Volume = 1.0!
         ' No watermark yet: a centred quarter box, the default transparency and white Arial 72 text,
-        ' and no 3D depth, as 003's MediaItem factory gives a new item.
+        ' and no 3D depth, as Utility's MediaItem factory gives a new item.
         Dim water As MediaInfoDLL.WatermarkInfo = mediaItem.WaterMarkInfo
         water.water_W = CInt(info.m_Width / 4)
         water.water_H = CInt(info.m_Height / 4)

@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-' CommonLibrary: the helpers that 002, 005 and 006 name at the top level (Win32 calls, their key
+' CommonLibrary: the helpers that CustControls, WELVALIXControls and AVCHDConverter name at the top level (Win32 calls, their key
 ' and message codes, the form counter and the key=value language list).
 Namespace Global.CommonLibrary
 
