@@ -1,6 +1,56 @@
 Partial Class FrmEditVideo
     Inherits CustControls.FormBase
 
+    Private WithEvents Pan_Original As WELVALIX.Controls.DoubleBufferedPanel
+    Private WithEvents Pan_Output As System.Windows.Forms.Panel
+    Private WithEvents pic_playaudio As System.Windows.Forms.PictureBox
+    Private WithEvents Pan_TabCrop As System.Windows.Forms.Panel
+    Private WithEvents Cmb_ViewTypes As System.Windows.Forms.ComboBox
+    Private WithEvents Num_Bottom As System.Windows.Forms.NumericUpDown
+    Private WithEvents Num_Top As System.Windows.Forms.NumericUpDown
+    Private WithEvents Num_Right As System.Windows.Forms.NumericUpDown
+    Private WithEvents Num_Left As System.Windows.Forms.NumericUpDown
+    Friend WithEvents BtnMin As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_Exit As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents LabTitle As WELVALIX.Controls.WELVALIXLabel
+    Private WithEvents Pan_TabEffect As System.Windows.Forms.Panel
+    Private WithEvents Cmb_Effect As System.Windows.Forms.ComboBox
+    Private WithEvents Pan_Tab3DEffect As System.Windows.Forms.Panel
+    Private WithEvents Pan_TabAudioEffect As System.Windows.Forms.Panel
+    Private WithEvents Pic_ShowFadeOut As System.Windows.Forms.PictureBox
+    Private WithEvents Pic_ShowFadeIn As System.Windows.Forms.PictureBox
+    Private WithEvents Pan_TabWatermark As System.Windows.Forms.Panel
+    Private WithEvents Txt_Water As System.Windows.Forms.TextBox
+    Private WithEvents Pan_TabTransition As System.Windows.Forms.Panel
+    Private WithEvents Pic_TranShowFadeOut As System.Windows.Forms.PictureBox
+    Private WithEvents Pic_TranShowFadeIn As System.Windows.Forms.PictureBox
+    Friend WithEvents Btn_Ok As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_Pause As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_Play As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_Stop As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_HorizontalVideo As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_VerticalVideo As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_ClockwiseVideo As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_AntiClockwiseVideo As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_TabTransition As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_TabCrop As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_TabEffect As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_TabWatermark As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_Tab3DEffect As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents IMG_Glasses As WELVALIX.Controls.WELVALIXImageList
+    Private WithEvents Timer_Start As System.Windows.Forms.Timer
+    Friend WithEvents LabEffect As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabBright As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabContrast As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabSaturation As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabEffect_3d As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents LabDepth As WELVALIX.Controls.WELVALIXLabel
+    Friend WithEvents Btn_CropReset As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_EffectReset As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_effectReset3D As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents btn_audioReset As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_ImageWater As WELVALIX.Controls.WELVALIXImageButton
+    Friend WithEvents Btn_WaterFont As WELVALIX.Controls.WELVALIXImageButton
     Friend WithEvents Btn_Applytoall As WELVALIX.Controls.WELVALIXImageButton
     Friend WithEvents btn_AntiClockwiseWatermark As WELVALIX.Controls.WELVALIXImageButton
     Friend WithEvents btn_HorizontalWatermark As WELVALIX.Controls.WELVALIXImageButton
