@@ -1041,7 +1041,7 @@ Public Partial Class FrmMetadata
         End If
     End Sub
 
-    Private Sub Txt_Video_SeasonNumbert_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Txt_Video_SeasonNumber.TextChanged
+    Private Sub Txt_Video_SeasonNumber_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Txt_Video_SeasonNumber.TextChanged
         If Me.ImgPList.SelectedIndex >= 0 AndAlso Me.ImgPList.SelectedIndex < _itemOptions.Count AndAlso Me.isCan Then
             Dim vInfo As MetaData = _itemOptions(Me.ImgPList.SelectedIndex)
             vInfo.TV_Season = Me.Txt_Video_SeasonNumber.Text.Trim

@@ -846,7 +846,7 @@ Public Class FrmMetadata1
             _itemOptions(ImgPreList.SelectedIndex) = stepmetaInfomation
         End If
     End Sub
-    Private Sub Auio_DiskNumber2_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Audio_Disk2_TextBox.TextChanged
+    Private Sub Audio_DiskNumber2_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Audio_Disk2_TextBox.TextChanged
         If Audio_Disk1_TextBox.Text <> "" AndAlso Audio_Disk2_TextBox.Text <> "" Then
             Dim number1, number2 As Integer
             If Not Integer.TryParse(ToDBC(Audio_Disk1_TextBox.Text), number1) OrElse Not Integer.TryParse(ToDBC(Audio_Disk2_TextBox.Text), number2) Then
@@ -897,7 +897,7 @@ Public Class FrmMetadata1
         _itemOptions(ImgPreList.SelectedIndex) = stepmetaInfomation
     End Sub
 
-    Private Sub Video_Episodenumber_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Video_EpisodeName_TextBox.TextChanged
+    Private Sub Video_EpisodeName_TextBox_TextChanged(sender As Object, e As EventArgs) Handles Video_EpisodeName_TextBox.TextChanged
         If (ImgPreList.SelectedIndex >= 0 AndAlso ImgPreList.SelectedIndex < _itemOptions.Count) AndAlso isCan Then
         Else
             Return

@@ -232,7 +232,7 @@ Partial Public Class MainForm
     ''' ReleaseCapture drops the control's mouse capture, and WM_SYSCOMMAND (&amp;H112) with
     ''' SC_MOVE plus HTCAPTION (&amp;HF012) starts the system move loop.
     ''' </summary>
-    Private Sub MainImag_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MainImage.MouseDown, Lab_Title.MouseDown, Pic_GettingStart.MouseDown
+    Private Sub MainImage_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MainImage.MouseDown, Lab_Title.MouseDown, Pic_GettingStart.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Win32.ReleaseCapture()
             Win32.SendMessage(Me.Handle, &H112&, &HF012&, 0)
@@ -271,7 +271,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Shortens the path until it fits, keeping a 20-pixel margin.
     ''' </summary>
-    Private Sub OutPahtTextLab_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_OutputFilePath.TextChanged
+    Private Sub txt_OutputFilePath_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_OutputFilePath.TextChanged
         Dim str As String = txt_OutputFilePath.Text
         Using gra As Graphics = Me.CreateGraphics()
 
