@@ -268,6 +268,15 @@ Public Class TaskViewItem
     End Function
 
     ''' <summary>
+    ''' Draws a new row background and disposes the one it replaces.
+    ''' </summary>
+    Private Sub ReplaceBackImage()
+        Dim oldBackImage As Image = MainImage.Image
+        MainImage.Image = GetBackImage()
+        If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Builds the row background from the parent's skin. Each skin image holds two states stacked
     ''' vertically: the top half is normal and the bottom half is selected. For example, an 800x296
     ''' sprite gives 148-pixel halves, matching the row height. Returns Nothing when the row has no
@@ -858,9 +867,7 @@ Public Class TaskViewItem
 				If timerConverter IsNot Nothing Then
 					timerConverter.[Stop]()
 				End If
-				Dim oldBackImage As Image = MainImage.Image
-				MainImage.Image = GetBackImage()
-				If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
+				ReplaceBackImage()
 				Exit Select
 
 			Case ConvertStates.ALLOWCONVERT
@@ -878,9 +885,7 @@ Public Class TaskViewItem
                     Btn_MediaData.Visible = False
                     ProgressBarConvert.Visible = True
                     DisplayStatusChange(False)
-                    Dim oldBackImage As Image = MainImage.Image
-                    MainImage.Image = GetBackImage()
-                    If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
+                    ReplaceBackImage()
                 End If
                 ProgressBarConvert.Value = 0
                 labProgress.Visible = False
@@ -1054,9 +1059,7 @@ Public Class TaskViewItem
 	''' </summary>
 	Private Sub TaskViewItem_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SizeChanged
         Me.Height = MainImage.Height
-        Dim oldBackImage As Image = MainImage.Image
-        MainImage.Image = GetBackImage()
-        If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
+        ReplaceBackImage()
 		pan_operation.Left = Me.Width - pan_operation.Width
 	End Sub
 	''' <summary>
@@ -1345,9 +1348,7 @@ Public Class TaskViewItem
 					If value Then
 						view.listItem_Click(Me, New MouseEventArgs(MouseButtons.Left, 0, 0, 0, 0))
 					End If
-					Dim oldBackImage As Image = MainImage.Image
-					MainImage.Image = GetBackImage()
-					If oldBackImage IsNot Nothing Then oldBackImage.Dispose()
+					ReplaceBackImage()
 				End If
 			End If
 		End Set
