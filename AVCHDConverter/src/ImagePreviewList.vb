@@ -138,15 +138,19 @@ Public Class ImagePreviewList
         Btn_Delete.Parent = Nothing
         Pan_ShowPic.Controls.Clear()
         While Not _imageList.Count = 0
-            ' The two shared thumbnails are not disposed here; every other image is.
-            If Not _imageList.Item(0).Image Is TaskView.ListItemsThumbnailVideo AndAlso
-               Not _imageList.Item(0).Image Is TaskView.ListItemsThumbnailAudio Then
-
-                _imageList.Item(0).Image.Dispose()
-            End If
-            _imageList.Item(0).Dispose()
+            DisposeItem(_imageList.Item(0))
             _imageList.RemoveAt(0)
         End While
+    End Sub
+
+    Private Sub DisposeItem(ByVal pb As PictureBox)
+        ' The two shared thumbnails are not disposed here; every other image is.
+        If Not pb.Image Is TaskView.ListItemsThumbnailVideo AndAlso
+           Not pb.Image Is TaskView.ListItemsThumbnailAudio Then
+
+            pb.Image.Dispose()
+        End If
+        pb.Dispose()
     End Sub
 #End Region
 #Region "删除事件"
@@ -160,12 +164,7 @@ Public Class ImagePreviewList
                 If Pic_BorderBox.Parent Is pb Then Pic_BorderBox.Parent = Nothing
                 Pan_ShowPic.Controls.Remove(pb)
                 _imageList.Remove(pb)
-                If Not pb.Image Is TaskView.ListItemsThumbnailVideo AndAlso
-                   Not pb.Image Is TaskView.ListItemsThumbnailAudio Then
-
-                    pb.Image.Dispose()
-                End If
-                pb.Dispose()
+                DisposeItem(pb)
                 ' This shifts every later item left by one slot. When the list is now empty the
                 ' loop body never runs, so _imageList(0) is not read.
                 For n As Integer = listindex To _imageList.Count - 1
