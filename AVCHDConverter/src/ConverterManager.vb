@@ -216,6 +216,9 @@ Public Class ConverterManager
                 End If
             Catch ex As Exception
                 MessageBox.Show("Failed to convert." + vbLf + ex.Message)
+                ' No command follows a failed start, so the run ends here as it does when no
+                ' convertible item is left.
+                IsConverting = False
             End Try
         End SyncLock
     End Sub
@@ -515,7 +518,9 @@ Public Class ConverterManager
         ' Starts at -1 because ConvertNext increments before use, so the first clip converted is
         ' index 0.
         _convertIndex = -1
-        _functionIdens.Clear()
+        SyncLock _waitIdentity
+            _functionIdens.Clear()
+        End SyncLock
         ConvertNext()
         ' Loops until IsConverting drops to False. Each pass blocks in FunctionIdens until a
         ' command is queued.
@@ -575,22 +580,24 @@ Public Class ConverterManager
     ''' </summary>
     Public Shared Property FunctionIdens() As Integer
         Private Get
-            If _functionIdens.Count = 0 Then
-                SyncLock _waitIdentity
+            ' The list is checked and read under the lock the setter adds under, so a command
+            ' queued between the check and the wait still wakes the getter.
+            SyncLock _waitIdentity
+                While _functionIdens.Count = 0
                     Threading.Monitor.Wait(_waitIdentity)
-                End SyncLock
-            End If
+                End While
 
-            Dim temp As Integer = _functionIdens(0)
-            If temp <> 1 Then
-                _functionIdens.RemoveAt(0)
-            End If
-            Return temp
+                Dim temp As Integer = _functionIdens(0)
+                If temp <> 1 Then
+                    _functionIdens.RemoveAt(0)
+                End If
+                Return temp
+            End SyncLock
         End Get
         Set(ByVal value As Integer)
             ' Queues the command and wakes every thread blocked in the getter.
-            _functionIdens.Add(value)
             SyncLock _waitIdentity
+                _functionIdens.Add(value)
                 Threading.Monitor.PulseAll(_waitIdentity)
             End SyncLock
         End Set
