@@ -17,12 +17,21 @@ Imports MessageManager
 Module Program
 
     ''' <summary>
-    ''' Besides the check, this kills every "ffmetadata" process whatever its folder. Kill failures
-    ''' are only logged. The result is True when another process shares this program's name, even
-    ''' one started from a different folder.
+    ''' When no other copy runs, this also kills every "ffmetadata" process whatever its folder. Kill
+    ''' failures are only logged. The result is True when another process shares this program's
+    ''' name, even one started from a different folder.
     ''' </summary>
     Function CheckRuning() As Boolean
-        Dim procArray() As Process = Process.GetProcessesByName("ffmetadata")
+        Dim procArray() As Process = Process.GetProcessesByName(Process.GetCurrentProcess().ProcessName)
+        If Not procArray Is Nothing Then
+            For Each proc As Process In procArray
+                If proc.Id <> Process.GetCurrentProcess.Id Then
+                    Return True
+                End If
+            Next
+        End If
+
+        procArray = Process.GetProcessesByName("ffmetadata")
         If Not procArray Is Nothing Then
 
             For Each proc As Process In procArray
@@ -31,15 +40,6 @@ Module Program
                 Catch ex As Exception
                     LogManager.WriteLineError("Failed to kill ffmetadata.exe. " + ex.Message)
                 End Try
-            Next
-        End If
-
-        procArray = Process.GetProcessesByName(Process.GetCurrentProcess().ProcessName)
-        If Not procArray Is Nothing Then
-            For Each proc As Process In procArray
-                If proc.Id <> Process.GetCurrentProcess.Id Then
-                    Return True
-                End If
             Next
         End If
         Return False
@@ -81,32 +81,36 @@ Module Program
 
     Private Sub KillEqualsProcess(pro_enc() As Process, ByVal fileName As String)
         For Each proc As Process In pro_enc
-            ' String.Equals is ordinal and case-sensitive, so the full path must match exactly.
-            If proc.MainModule.FileName.Equals(fileName) Then
-                Try
-                    proc.Kill()
-                Catch ex As Exception
-                    MessageBox.Show("Please end the process of " _
-                                    & Path.GetFileName(proc.MainModule.FileName) _
-                                    & " in Task Manager, error:" & vbLf & " " & ex.Message, _
-                                     "Message")
-                End Try
-            End If
+            Try
+                ' String.Equals is ordinal and case-sensitive, so the full path must match exactly.
+                If proc.MainModule.FileName.Equals(fileName) Then
+                    Try
+                        proc.Kill()
+                    Catch ex As Exception
+                        MessageBox.Show("Please end the process of " _
+                                        & Path.GetFileName(proc.MainModule.FileName) _
+                                        & " in Task Manager, error:" & vbLf & " " & ex.Message, _
+                                         "Message")
+                    End Try
+                End If
+            Catch ex As System.ComponentModel.Win32Exception
+                ' The module of another user's process, or of one of other bitness, can't be read;
+                ' such a process is not this folder's.
+            End Try
         Next
     End Sub
 
     <STAThread()>
     Public Sub Main(argv() As String)
-        ' This runs before the single-instance check, so a second launch also clears this folder's
-        ' encoder tools.
-        ClearCodec()
-
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
         If CheckRuning() Then
             MessageBox.Show("Program is running!")
             ShowWindow(ReleaseInfo.CompanyName & " " & ReleaseInfo.ProductName)
         Else
+            ' Only after the single-instance check, so a second launch leaves the running copy's
+            ' encoder tools alone.
+            ClearCodec()
             Try
                 Dim logPath As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\Log Files"
                 If Not Directory.Exists(logPath) Then
