@@ -212,7 +212,7 @@ Partial Public Class FrmEditVideo
             IMG_Glasses.ImageList.Add(Cmb_Effect_3d.Greenred)
             IMG_Glasses.ImageList.Add(Cmb_Effect_3d.Yellowblue)
         End If
-        For i As Integer = 0 To enumFields1.Length - 1
+        For i As Integer = 0 To enumFields3d.Length - 1
             Dim itemi As WELVALIX.Controls.WELVALIXComboboxItem = New WELVALIX.Controls.WELVALIXComboboxItem() With { _
                     .Value = Convert.ToInt32(enumFields3d(i).GetValue(Nothing)), _
                     .Text = enumFields3d(i).Name.Replace("_", " ") _
