@@ -266,4 +266,22 @@ Public Class DialogTests
         ' Empty fields are not sent.
         Assert.False(sent.ContainsKey(MetadataType.ALBUM))
     End Sub
+
+    <Fact>
+    Public Sub MetadataResetOnAFileWithoutATitleStoresTheOutputNameShown()
+        Dim item As TaskViewItem = Row(Clip("untitled.mp4"))
+        AppInfo.SysSetInfo.SysUserSetInfo.MetaDataNewPicture = Dir & Path.DirectorySeparatorChar
+        Dim dialog As New FrmMetadata()
+        Dim shownTitle As String = Nothing
+        WhenShown(dialog, Sub()
+                              Click(dialog, "Btn_Reset")
+                              shownTitle = Ctl(dialog, "Txt_Audio_Title").Text
+                              Click(dialog, "Btn_OK")
+                          End Sub)
+        Assert.Equal(DialogResult.OK, dialog.ShowDialog(New List(Of TaskViewItem) From {item}, False))
+
+        Assert.Equal("untitled", shownTitle)
+        Assert.Equal("untitled", item.ItemConfigInfo.MetaDatInfo.Title)
+        Assert.Equal("untitled", item.ItemConfigInfo.MetaDatInfo.TV_Show_Name)
+    End Sub
 End Class

@@ -747,13 +747,15 @@ Public Partial Class FrmMetadata
                 Next
             End If
             ' With no title in the file, both the show name and the title take the item's output
-            ' name.
+            ' name, in the fields and in the record.
             If Me.Txt_Audio_Title.Text = "" Then
                 Me.Txt_Video_Show.Text = _items(Me.ImgPList.SelectedIndex).VideoOutName
                 Me.Txt_Audio_Title.Text = Me.Txt_Video_Show.Text
+                newvInfo.TV_Show_Name = Me.Txt_Video_Show.Text.Trim
+                newvInfo.Title = Me.Txt_Audio_Title.Text.Trim
             End If
-            ' Replaces the whole record with what was read from the file. Anything the TextChanged
-            ' handlers wrote while the fields were filled above is discarded by this assignment.
+            ' Replaces the whole record with what was read from the file and the fallback above.
+            ' Anything the TextChanged handlers wrote while the fields were filled is discarded.
             _itemOptions(Me.ImgPList.SelectedIndex) = newvInfo
             _items(Me.ImgPList.SelectedIndex).ItemConfigInfo.IsLoadMetaInfo = True
         End If

@@ -343,13 +343,16 @@ Public Class FrmMetadata1
         End If
 
 
-        ' A file with no title gets the output name in both the show and title boxes.
+        ' A file with no title gets the output name in both the show and title boxes, and in the
+        ' entry.
         If Audio_Title_TextBox.Text = "" Then
             Video_Show_TextBox.Text = _items(ImgPreList.SelectedIndex).VideoOutName
             Audio_Title_TextBox.Text = Video_Show_TextBox.Text
+            tempMeta.TV_Show_Name = Video_Show_TextBox.Text.Trim()
+            tempMeta.Title = Audio_Title_TextBox.Text.Trim()
         End If
         ' This replaces whatever the TextChanged handlers wrote into the old entry while the boxes
-        ' were cleared and refilled. Only what SetData set on tempMeta is kept.
+        ' were cleared and refilled. Only what SetData and the fallback set on tempMeta is kept.
         _itemOptions(ImgPreList.SelectedIndex) = tempMeta
         _items(ImgPreList.SelectedIndex).ItemConfigInfo.IsLoadMetaInfo = True
     End Sub
