@@ -100,6 +100,10 @@ Public Class ThumbnailCreater
             If itemPtr <> IntPtr.Zero Then Marshal.FreeHGlobal(itemPtr)
             If optionMarshalled Then Marshal.DestroyStructure(convertOptionPtr, GetType(MediaInfo.ConvertOption))
             If convertOptionPtr <> IntPtr.Zero Then Marshal.FreeHGlobal(convertOptionPtr)
+            If _timeLineConverter <> IntPtr.Zero Then
+                EncoderDLL.VideoConverter_DestoryObj(_timeLineConverter)
+                _timeLineConverter = IntPtr.Zero
+            End If
         End Try
         Return False
     End Function
