@@ -10,7 +10,7 @@ Imports MessageManager
 
 
 ''' <summary>
-''' Startup entry point. It clears leftover encoder tools, allows one running copy, prepares logging
+''' Startup entry point. It allows one running copy, clears leftover encoder tools, prepares logging
 ''' and the codec library, loads settings and skins, runs the main window and cleans up after it
 ''' closes.
 ''' </summary>
